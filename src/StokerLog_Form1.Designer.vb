@@ -1,0 +1,60 @@
+Partial Class StokerLog
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents URL As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents StartButton As System.Windows.Forms.Button
+    Friend WithEvents StatusText As System.Windows.Forms.TextBox
+    Friend WithEvents Status As System.Windows.Forms.Label
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents CurrentTempLabel As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents GrillTemp As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents zg1 As ZedGraph.ZedGraphControl
+    Friend WithEvents FireText As System.Windows.Forms.TextBox
+    Friend WithEvents FireCurrent As System.Windows.Forms.TextBox
+    Friend WithEvents FireTarget As System.Windows.Forms.TextBox
+    Friend WithEvents FireLow As System.Windows.Forms.TextBox
+    Friend WithEvents FireHigh As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents FireLabel As System.Windows.Forms.Label
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents HelpToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElapsedHour As System.Windows.Forms.TextBox
+    Friend WithEvents ElapsedMinute As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Ramp As System.Windows.Forms.Label
+    Friend WithEvents UpdateStokerButton As System.Windows.Forms.Button
+    Friend WithEvents RampToggle As System.Windows.Forms.CheckBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveCookToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LoadCookToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RampTimer As System.Windows.Forms.Timer
+    Friend WithEvents AutoLidDetection As System.Windows.Forms.CheckBox
+    Friend WithEvents FanBar As System.Windows.Forms.ProgressBar
+    Friend WithEvents Fan As System.Windows.Forms.Label
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlarmsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FanCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents GraphSettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlarmOff As System.Windows.Forms.Button
+    Friend WithEvents AlarmSource As System.Windows.Forms.Label
+    Friend WithEvents AdvancedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowGraphNotes As System.Windows.Forms.CheckBox
+    Friend WithEvents SimulateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+
+End Class
