@@ -41,7 +41,7 @@ Public Class Alarms
             ' exactly 32; any other reading leaves firealarm as it was.
             If .ControlProbe.Name.name <> "No Control" And .ControlProbe.alarmtype = alarmtype.fire And .ControlProbe.Current.value > 0 And .ControlProbe.Current.value <> 32 Then
                 'fire alarm
-                If .ControlProbe.Current.value > .ControlProbe.HighSet.value Or (.ControlProbe.Current.value < .ControlProbe.LowSet.value And StokerLog.lid.LidOpen() = False) Then
+                If .ControlProbe.Current.value > .ControlProbe.HighSet.value Or (.ControlProbe.Current.value < .ControlProbe.LowSet.value And StokerLog.lid.LidOpen = False) Then
                     ' The guard makes a fire that stays out of range alarm only once; low readings
                     ' are ignored while the lid is open.
                     If firealarm = False Then
@@ -65,7 +65,7 @@ Public Class Alarms
             'end firealarm
             If .ControlProbe2.Name.name <> "No Control" And .ControlProbe2.alarmtype = alarmtype.fire And .ControlProbe2.Current.value > 0 And .ControlProbe2.Current.value <> 32 Then
                 'fire alarm 2
-                If .ControlProbe2.Current.value > .ControlProbe2.HighSet.value Or (.ControlProbe2.Current.value < .ControlProbe2.LowSet.value And StokerLog.lid.LidOpen() = False) Then
+                If .ControlProbe2.Current.value > .ControlProbe2.HighSet.value Or (.ControlProbe2.Current.value < .ControlProbe2.LowSet.value And StokerLog.lid.LidOpen = False) Then
                     ' This status line is rewritten on every check while pit 2 is out of range,
                     ' not only on the first.
                     StokerLog.StatusUpdate("high/low " & .ControlProbe2.HighSet.value & "/" & .ControlProbe2.LowSet.value)

@@ -23,7 +23,7 @@ Public Class CaptionEditForm
         With StokerLog
             Dim graph As ZedGraph.ZedGraphControl = WhichGraph
             Dim pane As ZedGraph.GraphPane = graph.GraphPane
-            pane.ReverseTransform(.CaptionmousePt, ax, ay, ay2)
+            pane.ReverseTransform(.CaptionmousePt, ax, ay)
             ' Assigning to an Integer rounds, so a minimum of 150.0 puts the note at 140.
             ATOY = pane.YAxis.Scale.Min - 10
             If pane.FindNearestPoint(.CaptionmousePt, PT, PI) Then
@@ -47,7 +47,7 @@ Public Class CaptionEditForm
                 ObjectCount = ObjectCount + 1
             Else
 
-                pane.ReverseTransform(.CaptionmousePt, ax, ay, ay2)
+                pane.ReverseTransform(.CaptionmousePt, ax, ay)
 
                 ' The note's Y is 10 units above the clicked position.
                 Dim noteText As New ZedGraph.TextObj(CaptionText.Text, ax, 10 + ay)

@@ -3,7 +3,7 @@
 ''' every handler finds its row again from the sender's Y position.
 ''' </summary>
 Public Class ProbeDisplay
-    Shared ProbeCount = 0
+    Public Shared ProbeCount = 0
     Public ProbeType As Label
     Public ProbeName As TextBox
     Public CurrentTemp As TextBox

@@ -81,11 +81,11 @@ Partial Public Class StokerLog
         ' The timer is off while a tick runs, so a slow read or reconnect cannot overlap the next
         ' tick. Paths that exit without turning it back on leave logging stopped.
         Timer1.Enabled = False
-        If UpdateRamp Then ChangeRamp()
+        If RampData.UpdateRamp Then ChangeRamp()
         RampedTempsForm.RampedTempsCheck()
         If AlarmSettings.TimedAlarm.Checked = True Then _
         alarms.CheckTimedAlarms()
-        If MailLogActive = True Then SendMailLog()
+        If Mail.MailLogActive = True Then Mail.SendMailLog()
         If httponly = True Then
             If Readstoker(Now) = False Then
                 TurnOffLogging()

@@ -130,7 +130,7 @@ Partial Public Class StokerLog
             End Try
 
             ' Set the caption bar
-            save.CurrentFile = System.IO.Path.GetFileName(odlgTextFile.FileName)
+            save.CurrentFile = System.IO.Path.GetFileName(FileName)
             Text = "StokerLog -- " & save.CurrentFile
             UpdateGraphName()
 
@@ -308,7 +308,7 @@ Partial Public Class StokerLog
         Dim gfx As System.Drawing.Graphics = Me.CreateGraphics
 
         If MoveText = True Then
-            thePane.ReverseTransform(mousePt, x1, y1, y2)
+            thePane.ReverseTransform(mousePt, x1, x2, y1, y2)
             theCaption.Location.Y = y1
             theCaption.Location.X = x1
 
