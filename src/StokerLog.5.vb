@@ -47,7 +47,7 @@ Partial Public Class StokerLog
         Dim StartingPoint = 0
         If AlarmCode(0).Length > 2 Then  'Check for empty list
             If SourceString.Contains(save.ControlProbe.Name.SerialNum) Then
-                If OnOrOff(counter) Then
+                If OnOrOff(0) Then
                     save.ControlProbe.alarmtype = alarmtype.fire
                 Else
                     save.ControlProbe.alarmtype = alarmtype.none
@@ -57,7 +57,7 @@ Partial Public Class StokerLog
                 StartingPoint = 1
             End If
             If AlarmCode(1) <> Nothing AndAlso SourceString.Contains(save.ControlProbe2.Name.SerialNum) Then
-                If OnOrOff(counter) Then
+                If OnOrOff(1) Then
                     save.ControlProbe2.alarmtype = alarmtype.fire
                 Else
                     save.ControlProbe2.alarmtype = alarmtype.none
@@ -109,6 +109,7 @@ Partial Public Class StokerLog
             Call SimulateStoker()
         Else 'Not simulating
             If telnet.ReadTelnet = False Then 'Stoker offline
+                alarms.ConnectionAlarm()
                 ' Keeps retrying until the user stops logging and the button reads "Start" again.
                 Do While StartButton.Text <> "Start"
                     StatusUpdate("Attempting to reconnect to stoker")
