@@ -19,6 +19,7 @@ Public Class StartTests
                        Call New BinaryFormatter().Serialize(stream, cook)
                    End Using
                    main = Ui.Start(file)
+                   Assert.Empty(Ui.Messages)
                    Assert.Equal("127.0.0.1:8181", main.URL.Text)
                    Assert.Equal("brisket.log", Ui.Forms.Advanced.LogFile.Text)
                    Assert.Equal("StokerLog -- brisket.bbq", main.Text)

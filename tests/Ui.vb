@@ -39,13 +39,13 @@ Friend Module Ui
                 UiThread.SetApartmentState(ApartmentState.STA)
                 UiThread.IsBackground = True
                 UiThread.Start()
-                Work.Add(AddressOf Setup)
             End If
         End SyncLock
         Dim failure As Exception = Nothing
         Using done As New ManualResetEventSlim()
             Work.Add(Sub()
                          Try
+                             If DialogTimer Is Nothing Then Setup()
                              body()
                          Catch ex As Exception
                              failure = ex
@@ -57,13 +57,14 @@ Friend Module Ui
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
-    ''' <summary>Puts the shipped registry values in place, as the README's start command does.</summary>
+    Public ReadOnly Folder As String = Path.GetDirectoryName(GetType(Ui).Assembly.Location)
+
+    ''' <summary>
+    ''' The files the build puts beside the exe go beside the test host, the program's startup path.
+    ''' </summary>
     Private Sub Setup()
-        Dim shipped = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "registry")
-        For Each file In Directory.GetFiles(shipped, "*", SearchOption.AllDirectories)
-            Dim target = Path.Combine(Home, ".mono", "registry", file.Substring(shipped.Length + 1))
-            Directory.CreateDirectory(Path.GetDirectoryName(target))
-            If Not IO.File.Exists(target) Then IO.File.Copy(file, target)
+        For Each file In {"192_168_1_9_html.txt"}
+            IO.File.Copy(Path.Combine(Folder, file), Path.Combine(Application.StartupPath, file), True)
         Next
         DialogTimer = New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
         AddHandler DialogTimer.Tick, AddressOf CloseDialogs
@@ -85,13 +86,63 @@ Friend Module Ui
         GetType(Microsoft.VisualBasic.ApplicationServices.ConsoleApplicationBase) _
             .GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance) _
             .SetValue(app, New ReadOnlyCollection(Of String)(args))
-        Forms.StokerLog = Nothing
+        For Each field In Forms.GetType().GetFields(BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
+            If field.Name.StartsWith("m_") AndAlso field.GetValue(Forms) IsNot Nothing Then Forms.GetType().GetProperty(field.Name.Substring(2)).SetValue(Forms, Nothing)
+        Next
+        ' The shipped registry values, as the start command puts them in place; the tests run in a
+        ' home folder of their own.
+        Dim shipped = Path.Combine(Folder, "registry")
+        For Each file In Directory.GetFiles(shipped, "*", SearchOption.AllDirectories)
+            Dim target = Path.Combine(Home, ".mono", "registry", file.Substring(shipped.Length + 1))
+            Directory.CreateDirectory(Path.GetDirectoryName(target))
+            IO.File.Copy(file, target, True)
+        Next
+        Global.StokerLog.ProbeDisplay.ProbeCount = 0
+        GetType(Global.StokerLog.ProbeDisplay).GetField("NextRow", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, 0)
+        Global.StokerLog.Alarms.firealarm = False
+        Global.StokerLog.Alarms.firealarm2 = False
+        Global.StokerLog.Alarms.ConnectionAlarmFired = False
+        Array.Clear(Global.StokerLog.Alarms.probealarms, 0, 15)
+        Array.Clear(Global.StokerLog.Alarms.TimedAlarmFired, 0, 15)
         Messages.Clear()
         Dim main = Forms.StokerLog
         main.Show()
         Pump(200)
         Return main
     End Function
+
+    Private controller As StokerStandIn.Controller
+
+    ''' <summary>The controller stand-in, serving HTTP on 127.0.0.1:18080 and telnet on port 23.</summary>
+    Public Function StandIn() As StokerStandIn.Controller
+        If controller Is Nothing Then
+            controller = New StokerStandIn.Controller(IO.File.ReadAllText(Path.Combine(Folder, "192_168_1_9_html.txt")))
+            controller.Serve(18080)
+            controller.ServeTelnet()
+        End If
+        Return controller
+    End Function
+
+    ''' <summary>Another controller stand-in, serving the page file over HTTP only.</summary>
+    Public Function NewStandIn(port As Integer, page As String) As StokerStandIn.Controller
+        Dim other As New StokerStandIn.Controller(IO.File.ReadAllText(Path.Combine(Folder, page)))
+        other.Serve(port)
+        Return other
+    End Function
+
+    ''' <summary>Starts the program pointed at a controller stand-in.</summary>
+    Public Function StartAgainstStandIn(Optional port As Integer = 18080) As Global.StokerLog.StokerLog
+        StandIn()
+        Dim main = Start()
+        main.URL.Text = "127.0.0.1:" & port
+        main.save.StokerURL = main.URL.Text
+        Return main
+    End Function
+
+    ''' <summary>Clicks a control as a user does: a check box toggles, then its Click handlers run.</summary>
+    Public Sub Click(control As Control)
+        control.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
 
     Public Sub Pump(milliseconds As Integer)
         WaitFor(Function() False, milliseconds)
