@@ -468,6 +468,7 @@ Partial Public Class StokerLog
         Dim previousCursor As Cursor
         previousCursor = Cursor
         Cursor = Cursors.WaitCursor
+        save.StokerURL = URL.Text
         ReadStoker(Now)
         Cursor = previousCursor
     End Sub

@@ -135,7 +135,6 @@ Friend Module Ui
         StandIn()
         Dim main = Start()
         main.URL.Text = "127.0.0.1:" & port
-        main.save.StokerURL = main.URL.Text
         Return main
     End Function
 
