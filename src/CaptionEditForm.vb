@@ -63,7 +63,7 @@ Public Class CaptionEditForm
             graph.Refresh()
 
         End With
-        If StokerLog.EnableTwitter.Enabled Then
+        If StokerLog.EnableTwitter.Checked Then
             Twitter2.SendTwitterMessage("Graph note: " + CaptionText.Text)
         End If
         Close()
@@ -111,7 +111,7 @@ Public Class CaptionEditForm
             graph.Invalidate()
             graph.Refresh()
         End With
-        If StokerLog.EnableTwitter.Enabled Then
+        If StokerLog.EnableTwitter.Checked Then
             Twitter2.SendTwitterMessage("Graph note: " + CaptionString + "Temp = " & location)
         End If
 

@@ -35,12 +35,12 @@ Public Class Twitter2
         Try
             ' The typed PIN is the verifier that trades the request token for an access token.
             accessToken = OAuthUtility.GetAccessToken(consumerKey, consumerSecret, requestToken.Token, TwitterForm.TwitterPinTextBox.Text)
+            SavedToken = accessToken.Token
+            SavedTokenSecret = accessToken.TokenSecret
             SendTwitterMessage("Twitter Initialized at " & Now)
             TwitterForm.TwitterStatusTextBox.ForeColor = Drawing.Color.Black
             TwitterForm.TwitterStatusTextBox.Text = "Success!  Check your account for a message."
             TwitterForm.TwitterTest.Enabled = False
-            SavedToken = accessToken.Token
-            SavedTokenSecret = accessToken.TokenSecret
         Catch ex As Exception
             TwitterForm.TwitterStatusTextBox.ForeColor = Drawing.Color.Red
             TwitterForm.TwitterStatusTextBox.Text = "Error: " & ex.Message

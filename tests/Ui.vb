@@ -13,6 +13,8 @@ Friend Module Ui
     Private UiThread As Thread
     Private DialogTimer As Windows.Forms.Timer
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>What the program and the stand-ins print on standard output.</summary>
+    Public ReadOnly Output As New StringWriter
     ''' <summary>A test may answer a modal form itself; return True when it did.</summary>
     Public DialogHandler As Func(Of Form, Boolean)
 
@@ -66,6 +68,7 @@ Friend Module Ui
         For Each file In {"192_168_1_9_html.txt"}
             IO.File.Copy(Path.Combine(Folder, file), Path.Combine(Application.StartupPath, file), True)
         Next
+        Console.SetOut(TextWriter.Synchronized(Output))
         DialogTimer = New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
         AddHandler DialogTimer.Tick, AddressOf CloseDialogs
     End Sub
@@ -82,6 +85,15 @@ Friend Module Ui
 
     ''' <summary>Starts the program afresh, as its start does, with these command-line arguments.</summary>
     Public Function Start(ParamArray args As String()) As Global.StokerLog.StokerLog
+        Return Launch(True, args)
+    End Function
+
+    ''' <summary>Starts the program again with the settings it saved.</summary>
+    Public Function Restart() As Global.StokerLog.StokerLog
+        Return Launch(False, {})
+    End Function
+
+    Private Function Launch(shippedSettings As Boolean, args As String()) As Global.StokerLog.StokerLog
         Dim app = Global.StokerLog.My.MyProject.Application
         GetType(Microsoft.VisualBasic.ApplicationServices.ConsoleApplicationBase) _
             .GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance) _
@@ -91,11 +103,12 @@ Friend Module Ui
         Next
         ' The shipped registry values, as the start command puts them in place; the tests run in a
         ' home folder of their own.
-        Dim shipped = Path.Combine(Folder, "registry")
-        For Each file In Directory.GetFiles(shipped, "*", SearchOption.AllDirectories)
-            Dim target = Path.Combine(Home, ".mono", "registry", file.Substring(shipped.Length + 1))
-            Directory.CreateDirectory(Path.GetDirectoryName(target))
-            IO.File.Copy(file, target, True)
+        Dim shipped = Path.Combine(Folder, "registry", "CurrentUser")
+        For Each file In If(shippedSettings, Directory.GetFiles(shipped, "values.xml", SearchOption.AllDirectories), {})
+            Dim key = "HKEY_CURRENT_USER\" & Path.GetDirectoryName(file).Substring(shipped.Length + 1).Replace("/", "\")
+            For Each value In XDocument.Load(file).Root.Elements("value")
+                Microsoft.Win32.Registry.SetValue(key, value.@name, If(value.@type = "int", CObj(CInt(value.Value)), value.Value))
+            Next
         Next
         Global.StokerLog.ProbeDisplay.ProbeCount = 0
         GetType(Global.StokerLog.ProbeDisplay).GetField("NextRow", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, 0)
