@@ -133,7 +133,7 @@ Public Class Mail
 
                 GraphCounter = 1
                 ' The same path is reused, so each graph overwrites the previous one.
-                FileName = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\stokerlog.jpg"
+                FileName = IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "stokerlog.jpg")
                 Try
 
                     StokerLog.zg1.GraphPane.GetImage.Save(FileName, System.Drawing.Imaging.ImageFormat.Jpeg)

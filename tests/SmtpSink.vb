@@ -45,8 +45,12 @@ Public Class SmtpSink
     End Sub
 
     Public Function Count() As Integer
+        Return Received().Count
+    End Function
+
+    Public Function Received() As List(Of String)
         SyncLock Messages
-            Return Messages.Count
+            Return Messages.ToList()
         End SyncLock
     End Function
 End Class
