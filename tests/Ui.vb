@@ -65,7 +65,7 @@ Friend Module Ui
     ''' The files the build puts beside the exe go beside the test host, the program's startup path.
     ''' </summary>
     Private Sub Setup()
-        For Each file In {"192_168_1_9_html.txt"}
+        For Each file In {"192_168_1_9_html.txt", "StokerLog Help.htm"}
             IO.File.Copy(Path.Combine(Folder, file), Path.Combine(Application.StartupPath, file), True)
         Next
         Console.SetOut(TextWriter.Synchronized(Output))
