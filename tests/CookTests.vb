@@ -34,7 +34,8 @@ Public Class CookTests
     Public Sub CookSavedWithCtrlSLoadsBackWithCtrlL()
         Ui.Run(Sub()
                    Dim file = Path.Combine(Ui.Home, "ribs.bbq")
-                   Dim main = Ui.StartAgainstStandIn()
+                   Ui.NewStandIn(18085, "192_168_1_9_html.txt")
+                   Dim main = Ui.StartAgainstStandIn(18085)
                    main.RefreshDataFromStokerToolStripMenuItem.PerformClick()
                    main.save.TimedCookMinutes(2) = 95
                    main.save.LogFile = Path.Combine(Ui.Home, "ribs.log")
@@ -47,7 +48,7 @@ Public Class CookTests
                    main.LoadCookToolStripMenuItem.PerformClick()
                    Ui.DialogHandler = Nothing
                    Assert.Equal("StokerLog -- ribs.bbq", main.Text)
-                   Assert.Equal("127.0.0.1:18080", main.URL.Text)
+                   Assert.Equal("127.0.0.1:18085", main.URL.Text)
                    Assert.Equal(95, main.save.TimedCookMinutes(2))
                    Assert.Equal(Path.Combine(Ui.Home, "ribs.log"), Ui.Forms.Advanced.LogFile.Text)
                    Assert.Equal("Brisket", main.probedisplaypointer(0).ProbeName.Text)
@@ -109,7 +110,8 @@ Public Class CookTests
     <Fact>
     Public Sub RampedCookSetsNewFireTargetWhenProbeReachesItsTemp()
         Ui.Run(Sub()
-                   Dim main = Ui.StartAgainstStandIn()
+                   Dim controller = Ui.NewStandIn(18084, "192_168_1_9_html.txt")
+                   Dim main = Ui.StartAgainstStandIn(18084)
                    main.RefreshDataFromStokerToolStripMenuItem.PerformClick()
                    main.RampTempsToolStripMenuItem.PerformClick()
                    Dim ramp = Ui.Forms.RampedTempsForm
@@ -120,10 +122,9 @@ Public Class CookTests
                    Ui.Click(main.RampedCook)
                    main.StartButton.PerformClick()
                    Assert.True(Ui.WaitFor(Function() main.FireTarget.Text = "260", 5000))
-                   Assert.Contains("name=""ta0F0000116F0FC030"" value=""260""", Ui.StandIn().Page())
+                   Assert.Contains("name=""ta0F0000116F0FC030"" value=""260""", controller.Page())
                    Assert.Contains(main.zg1.GraphPane.GraphObjList.OfType(Of ZedGraph.TextObj)(), Function(t) t.Text = "Temp Ramp to 260")
                    main.StartButton.PerformClick()
-                   Ui.StandIn().Apply("ta0F0000116F0FC030=225")
                End Sub)
     End Sub
 
