@@ -15,7 +15,7 @@ Public Class CaptionEditForm
     ''' </summary>
     Private Sub CaptionAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CaptionAdd.Click
 
-        Dim ax As Double, ay As Double, ay2 As Double
+        Dim ax As Double, ay As Double
         Dim PT As ZedGraph.LineItem = Nothing
         Dim ATOY As Integer
         Dim PI As Integer

@@ -23,7 +23,6 @@ End Class
 
 Public Class TwitterResponse(Of T)
     Public Result As RequestResult
-    Public ResponseObject As T
 End Class
 
 Public Class OAuthUtility
@@ -58,14 +57,12 @@ Public Class OAuthUtility
 End Class
 
 Public Class TwitterStatus
-    Public Text As String
-
     Public Shared Function Update(tokens As OAuthTokens, text As String) As TwitterResponse(Of TwitterStatus)
         If String.IsNullOrEmpty(tokens.AccessToken) OrElse String.IsNullOrEmpty(tokens.AccessTokenSecret) Then
             Return New TwitterResponse(Of TwitterStatus) With {.Result = RequestResult.Unauthorized}
         End If
         Dim timeline As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "twitter_timeline.txt")
         File.AppendAllText(timeline, DateTime.Now.ToString("s") & vbTab & text.Replace(vbCrLf, " ") & Environment.NewLine)
-        Return New TwitterResponse(Of TwitterStatus) With {.Result = RequestResult.Success, .ResponseObject = New TwitterStatus With {.Text = text}}
+        Return New TwitterResponse(Of TwitterStatus) With {.Result = RequestResult.Success}
     End Function
 End Class
