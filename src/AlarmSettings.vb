@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Timed alarm minutes, the sound file of each alarm and the web alarm URL. Done stores the minutes
-''' in the cook and the files and URL in the registry, under the names ReadAlarmSettings reads.
+''' in the cook and puts them back in the boxes as stored ("abc" becomes 0); it stores the files
+''' and URL in the registry, under the names ReadAlarmSettings reads.
 ''' </summary>
 Public Class AlarmSettings
 
@@ -9,6 +10,9 @@ Public Class AlarmSettings
             .save.TimedAlarm(0) = CInt(Val(AlarmMinutes0.Text))
             .save.TimedAlarm(1) = CInt(Val(AlarmMinutes1.Text))
             .save.TimedAlarm(2) = CInt(Val(AlarmMinutes2.Text))
+            AlarmMinutes0.Text = CStr(.save.TimedAlarm(0))
+            AlarmMinutes1.Text = CStr(.save.TimedAlarm(1))
+            AlarmMinutes2.Text = CStr(.save.TimedAlarm(2))
             .Settings.SetAlarmFile("Fire Alarm", FireAlarmFile.Text)
             .Settings.SetAlarmFile("Probe0 Alarm", ProbeAlarmFile0.Text)
             .Settings.SetAlarmFile("Probe1 Alarm", ProbeAlarmFile1.Text)

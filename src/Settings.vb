@@ -47,8 +47,9 @@ Public Class Settings
             StokerLog.save.LogFile = CStr(result)
 
             ' A bare file name is placed in My Documents. For example, "cook.log" becomes "<My
-            ' Documents>\cook.log". A value with any backslash is used as given.
-            If StokerLog.save.LogFile.IndexOf("\") < 0 Then StokerLog.save.LogFile = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\" + StokerLog.save.LogFile
+            ' Documents>\cook.log". A value that names a folder, with either separator, is used as
+            ' given.
+            If StokerLog.save.LogFile.IndexOfAny({"\"c, "/"c}) < 0 Then StokerLog.save.LogFile = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\" + StokerLog.save.LogFile
 
             ' Each reader below loads its own subkey and writes into controls, so the forms must
             ' already exist.
@@ -101,7 +102,7 @@ Public Class Settings
         Dim i As Integer
         With StokerLog
             result = My.Computer.Registry.GetValue(key, "BackgroundColor", Nothing)
-            .FireText.ForeColor = Color.FromArgb(CInt(result))
+            .FireText.BackColor = Color.FromArgb(CInt(result))
             ' The chart background is a vertical gradient from a fixed near-white to the stored
             ' colour.
             StokerLog.zg1.GraphPane.Chart.Fill = New ZedGraph.Fill(Color.FromArgb(255, 255, 245), Color.FromArgb(CInt(result)), 90.0F)

@@ -362,14 +362,14 @@ Partial Public Class StokerLog
                 save.ControlProbe.Target.SerialNum & "=" & save.ControlProbe.Target.value.ToString & "&" & _
                  save.ControlProbe.LowSet.SerialNum & "=" & save.ControlProbe.LowSet.value.ToString & "&" & _
                  save.ControlProbe.HighSet.SerialNum & "=" & save.ControlProbe.HighSet.value.ToString & "&al" & _
-                 save.ControlProbe.Name.SerialNum.Substring(2) & "=0&"
+                 save.ControlProbe.Name.SerialNum.Substring(2) & "=" & CInt(save.ControlProbe.alarmtype) & "&"
         End If
         If save.ControlProbe2.Name.name <> "No Control" Then
             PostString = PostString & save.ControlProbe2.Name.SerialNum & "=" & save.ControlProbe2.Name.name.Replace(" ", " ") & "&" & _
                save.ControlProbe2.Target.SerialNum & "=" & save.ControlProbe2.Target.value.ToString & "&" & _
                 save.ControlProbe2.LowSet.SerialNum & "=" & save.ControlProbe2.LowSet.value.ToString & "&" & _
                 save.ControlProbe2.HighSet.SerialNum & "=" & save.ControlProbe2.HighSet.value.ToString & "&al" & _
-                save.ControlProbe2.Name.SerialNum.Substring(2) & "=0&"
+                save.ControlProbe2.Name.SerialNum.Substring(2) & "=" & CInt(save.ControlProbe2.alarmtype) & "&"
         End If
 
         ' Blower pairings come after all names and limits, each keyed by the control probe serial
@@ -387,7 +387,7 @@ Partial Public Class StokerLog
                 save.Probe(i).Target.SerialNum & "=" & save.Probe(i).Target.value.ToString & "&" & _
                  save.Probe(i).LowSet.SerialNum & "=" & save.Probe(i).LowSet.value.ToString & "&" & _
                  save.Probe(i).HighSet.SerialNum & "=" & save.Probe(i).HighSet.value.ToString & "&al" & _
-                 save.Probe(i).Name.SerialNum.Substring(2) & "=0&" & _
+                 save.Probe(i).Name.SerialNum.Substring(2) & "=" & CInt(save.Probe(i).alarmtype) & "&" & _
                  "sw" & save.Probe(i).Name.SerialNum.Substring(2) & "=None&"
 
         Next

@@ -16,6 +16,7 @@ Public Class AlarmTests
                    Ui.DialogHandler = Function(form)
                                           Dim dialog = TryCast(form, AlarmSettings)
                                           If dialog Is Nothing Then Return False
+                                          dialog.AlarmMinutes0.Text = "abc"
                                           dialog.AlarmMinutes1.Text = "45"
                                           dialog.FireAlarmFile.Text = "fire.wav"
                                           dialog.ProbeAlarmFile0.Text = "food.wav"
@@ -26,6 +27,8 @@ Public Class AlarmTests
                    main.AlarmsToolStripMenuItem.PerformClick()
                    Ui.DialogHandler = Nothing
                    Assert.Equal({0, 45, 0}, main.save.TimedAlarm.Take(3))
+                   Assert.Equal("0", Ui.Forms.AlarmSettings.AlarmMinutes0.Text)
+                   Alarms.CheckTimedAlarms()
                    Assert.Equal("fire.wav", Registry.GetValue(AlarmsKey, "Fire Alarm", Nothing))
                    Assert.Equal("http://127.0.0.1:18080/alarm", Registry.GetValue(AlarmsKey, "Web Alarm", Nothing))
 

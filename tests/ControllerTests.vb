@@ -88,6 +88,8 @@ Public Class ControllerTests
                    main.RefreshDataFromStokerToolStripMenuItem.PerformClick()
                    Assert.Equal("240", main.FireTarget.Text)
                    Assert.Equal("Shoulder", main.probedisplaypointer(1).ProbeName.Text)
+                   Assert.True(main.RadioButton3.Checked)
+                   Assert.Equal({Global.StokerLog.alarmtype.food, Global.StokerLog.alarmtype.food, Global.StokerLog.alarmtype.none}, main.save.Probe.Take(3).Select(Function(p) p.alarmtype).ToArray())
                End Sub)
     End Sub
 

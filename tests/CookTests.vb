@@ -196,6 +196,7 @@ Public Class CookTests
                                           Return True
                                       End Function
                    graph.Button6.PerformClick()
+                   graph.Button1.PerformClick()
                    Ui.DialogHandler = Nothing
                    Assert.Equal(Color.FromArgb(0, 0, 255).ToArgb(), main.zg1.GraphPane.CurveList(1).Color.ToArgb())
 
@@ -203,6 +204,11 @@ Public Class CookTests
                    Assert.Equal(75, main.KeepWarmPercent)
                    Assert.Equal(7, AutoLid.LidOpenDelay)
                    Assert.Equal(Path.Combine(Ui.Home, "smoke.log"), main.save.LogFile.Replace("\", "/"))
+                   Assert.Equal(Color.FromArgb(255, 255, 190).ToArgb(), main.FireText.BackColor.ToArgb())
+                   Dim chosen = Path.Combine(Ui.Home, "cooks", "cook.log")
+                   main.Settings.SetLogFile(chosen)
+                   main.Settings.ReadSettings()
+                   Assert.Equal(chosen, main.save.LogFile)
                    Assert.Equal(350, main.zg1.GraphPane.YAxis.Scale.Max)
                    Assert.Equal(40, main.zg1.GraphPane.YAxis.Scale.Min)
                    Assert.Equal(Color.FromArgb(0, 0, 255).ToArgb(), CInt(Registry.GetValue(Key & "\Graph", "FanColor", Nothing)))
