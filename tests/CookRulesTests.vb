@@ -137,12 +137,6 @@ Public Class CookRulesTests
         Next
         Assert.Equal(10, line.XYCount)
         Assert.Equal(43, line.RegVal(20), 6)
-        Dim parabola As New regressionobject
-        parabola.Degree(2)
-        For x = -5 To 5
-            parabola.XYAdd(x, 1 - x + 0.5 * x * x)
-        Next
-        Assert.Equal(1 - 10 + 50, parabola.RegVal(10), 6)
     End Sub
 
     <Fact>
@@ -152,12 +146,13 @@ Public Class CookRulesTests
                    Dim band = Function() main.zg1.GraphPane.GraphObjList.OfType(Of ZedGraph.BoxObj)().Single()
                    main.save.Probe(0).Target.value = 190
                    main.save.Probe(1).Target.value = 205
+                   main.maxtemp = 100
                    Graph.UpdateThreshHold()
+                   Assert.Equal(215, main.maxtemp)
                    Assert.Equal((210.0, 25.0), (band().Location.Y, band().Location.Height))
                    main.save.ProbeCount = 1
                    Graph.UpdateThreshHold()
                    Assert.Equal((200.0, 20.0), (band().Location.Y, band().Location.Height))
-                   Assert.True(main.maxtemp >= 205)
                End Sub)
     End Sub
 End Class

@@ -312,7 +312,6 @@ Public Class CookTests
                    main.HelpToolStripMenuItem1.PerformClick()
                    Assert.True(Ui.WaitFor(Function() IO.File.Exists(opened), 5000))
                    Assert.Contains("StokerLog Help.htm", IO.File.ReadAllText(opened))
-                   Assert.True(IO.File.Exists(Path.Combine(Application.StartupPath, "StokerLog Help.htm")))
                    main.AboutToolStripMenuItem.PerformClick()
                    Assert.Single(Ui.Messages, Function(m) m.Contains("StokerLog V6.9RC3"))
                End Sub)

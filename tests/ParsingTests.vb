@@ -46,6 +46,7 @@ Public Class ParsingTests
                    main.TempTimer.ProcessString("7C0000116F0FB530: 3 25 77 -7.5 0.2 1 0.8 150.5" & vbCrLf, Now)
                    Assert.Equal("Not enough fields in the telnet string", main.StatusText.Text)
                    main.TempTimer.ProcessString("7C0000116F0FB53: 3 25 77 -7.5 0.2 1 0.8 23.3 150.5" & vbCrLf, Now)
+                   Assert.Contains("Invalid serial number length.  Str= 7C0000116F0FB53:", Ui.Output.ToString())
                    main.TempTimer.ProcessString("7C0000116F0FB53:0 3 25 77 -7.5 0.2 1 0.8 23.3 150.5" & vbCrLf, Now)
                    Assert.Equal("Invalid serial number!", main.StatusText.Text)
                    main.TempTimer.ProcessString("7C0000116F0FB530: 3 25 77 -7.5 0.2 x 0.8 23.3 150.5" & vbCrLf, Now)
