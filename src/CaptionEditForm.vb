@@ -26,6 +26,8 @@ Public Class CaptionEditForm
             pane.ReverseTransform(.CaptionmousePt, ax, ay)
             ' Assigning to an Integer rounds, so a minimum of 150.0 puts the note at 140.
             ATOY = pane.YAxis.Scale.Min - 10
+            ' A note takes up to two index entries, so the index grows before it is full.
+            If ObjectCount + 2 > CaptionObjectIndex.Length Then ReDim Preserve CaptionObjectIndex(CaptionObjectIndex.Length * 2)
             If pane.FindNearestPoint(.CaptionmousePt, PT, PI) Then
 
 
@@ -95,6 +97,7 @@ Public Class CaptionEditForm
             noteText.FontSpec.Angle = 90
             noteText.FontSpec.FontColor = color
             noteText.FontSpec.Fill.IsVisible = True
+            If ObjectCount + 2 > CaptionObjectIndex.Length Then ReDim Preserve CaptionObjectIndex(CaptionObjectIndex.Length * 2)
             ' Count before the add is the index the new note will take.
             CaptionObjectIndex(ObjectCount) = pane.GraphObjList.Count
             CaptionObjectIndex(ObjectCount) = pane.GraphObjList.Count

@@ -27,6 +27,7 @@ Public Class Mail
         ' later reports.
         message.Dispose()
         messagesent = True
+        If e.Error IsNot Nothing Then StokerLog.StatusUpdateError("Email failed: " & e.Error.Message)
     End Sub
 
     Public Shared Function SendMail(ByVal mymessage As String, ByVal [subject] As String, ByVal file As String)
@@ -39,7 +40,13 @@ Public Class Mail
         Dim client As New SmtpClient(SMPTHost, PortNumber)
         client.EnableSsl = UseSSL
         client.Credentials = New System.Net.NetworkCredential(UserName, Password, "")
-        Dim myfrom As New System.Net.Mail.MailAddress(From, "")
+        Dim myfrom As MailAddress
+        Try
+            myfrom = New System.Net.Mail.MailAddress(From, "")
+        Catch failed As Exception
+            messagesent = True
+            Return "From field wrong"
+        End Try
 
         Dim mysendto As MailAddress
         Try

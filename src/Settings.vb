@@ -44,7 +44,8 @@ Public Class Settings
             AutoLid.LidOpenDelay = CInt(CStr(result))
 
             result = My.Computer.Registry.GetValue(MyRegistryPath, "LogFile", Nothing)
-            StokerLog.save.LogFile = CStr(result)
+            ' A value never saved takes the shipped default name.
+            StokerLog.save.LogFile = If(CStr(result), "StokerLog.log")
 
             ' A bare file name is placed in My Documents. For example, "cook.log" becomes "<My
             ' Documents>\cook.log". A value that names a folder, with either separator, is used as

@@ -282,6 +282,7 @@ Partial Public Class StokerLog
             If (telnet.ProcessReceviedString() = False) Then
                 TurnOffLogging()
                 Me.Cursor = oldcursor
+                Exit Sub
             End If
 
             Me.Cursor = oldcursor

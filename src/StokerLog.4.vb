@@ -40,6 +40,7 @@ Partial Public Class StokerLog
                 Dim myWebResponse As WebResponse = mywebrequest.GetResponse
                 mystreamreader = New StreamReader(myWebResponse.GetResponseStream())
                 v = mystreamreader.ReadToEnd()
+                myWebResponse.Close()
                 mystreamreader = Nothing
                 Me.Cursor = oldcursor
             Catch exError As Exception

@@ -121,6 +121,7 @@ Partial Public Class StokerLog
             Dim stream As New FileStream(FileName, FileMode.Open)
             Try
                 Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+                formatter.Binder = New CookFileBinder()
                 save = DirectCast(formatter.Deserialize(stream), save)
             Catch Ex As System.Runtime.Serialization.SerializationException
                 StatusUpdateError("Failed to deserialize. Reason: " & Ex.Message)
@@ -315,7 +316,8 @@ Partial Public Class StokerLog
             If MoveArrow = True Then
                 Dim ArrowPos As Location = theArrow.Location
                 thePane.GraphObjList.Remove(theArrow)
-                theArrow = New ZedGraph.ArrowObj(Color.Red, 10, x2, y2, ArrowPos.X2, ArrowPos.Y2)
+                ' The arrow starts where its note now stands.
+                theArrow = New ZedGraph.ArrowObj(Color.Red, 10, x1, y1, ArrowPos.X2, ArrowPos.Y2)
 
                 thePane.GraphObjList.Add(theArrow)
             End If
@@ -323,7 +325,7 @@ Partial Public Class StokerLog
             CaptionEditForm.WhichGraph.Update()
         Else
             If MoveArrow = True Then
-                thePane.ReverseTransform(mousePt, x1 <> Nothing, y1, x2, y2)
+                thePane.ReverseTransform(mousePt, x2, y2)
                 Dim ArrowPos As Location = theArrow.Location
                 thePane.GraphObjList.Remove(theArrow)
                 theArrow = New ZedGraph.ArrowObj(Color.Red, 10, x2, y2, ArrowPos.X2, ArrowPos.Y2)
@@ -499,9 +501,11 @@ Partial Public Class StokerLog
 
 
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        If Quitting Then Exit Sub
         If MessageBox.Show("Are you sure you want to quit Stokerlog?", "StokerLog", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
             e.Cancel = True
         Else
+            Quitting = True
             Application.Exit()
         End If
     End Sub

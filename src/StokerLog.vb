@@ -142,6 +142,11 @@ Partial Public Class StokerLog
     Dim FirstAfterHTTP As Boolean = True
     Public SecondWindowUp As Boolean = False
     Public HTTPOnly As Boolean = False
+    ''' <summary>
+    ''' Set once quitting is confirmed. Exiting raises Closing again on every open window, so the
+    ''' question is then not asked again. Shared, because exiting disposes this window first.
+    ''' </summary>
+    Public Shared Quitting As Boolean = False
 
     ''' <summary>
     ''' These four are declared As Object, so every member call on them is late-bound. That needs

@@ -60,10 +60,12 @@ Public Class StokerLog2
     End Sub
 
     Private Sub Stokerlog2_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If StokerLog.Quitting Then Exit Sub
         If MessageBox.Show("Are you sure you want to quit Stokerlog?", "StokerLog", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
             e.Cancel = True
         Else
             ' Ends the whole program, not just this window.
+            StokerLog.Quitting = True
             Application.Exit()
         End If
     End Sub

@@ -100,9 +100,9 @@ Public Class Telnet
             StokerLog.StatusUpdate("Step 5/5")
             SendTelnetCommand("bbq -t", "/>")
             ' At most six bbq -t attempts in total; the check after the fifth resend returns False
-            ' without looking at its reply.
+            ' without looking at its reply. A step that failed to send or receive left no reply.
             Dim retries As Integer = 1
-            While RecvString.Contains("fail")
+            While RecvString Is Nothing OrElse RecvString.Contains("fail")
                 StokerLog.StatusUpdate("Stoker failed to start -- retrying (" & retries & ")")
                 Telnet.Wait(1000)
                 SendTelnetCommand("bbq -t", "/>")
@@ -148,6 +148,7 @@ Public Class Telnet
         Do
             Dim lineend As Integer = Str.IndexOf(vbCrLf, linestart)
             If lineend < 0 Then      'Don't see the End just get out of here
+                StokerLog.telnet.RecvString = Str.Substring(linestart)  ' Only the partial line is kept,
                 Return True          'and wait for it to complete
             End If
 
@@ -201,6 +202,7 @@ Public Class Telnet
                 ' matches.
                 Do
                     BytesRcvd = tnSocket.Receive(BytesReceived, BytesReceived.Length, 0) ' Receive the first data.
+                    If BytesRcvd = 0 Then Throw New SocketException(10054) ' The controller closed the connection.
                     ST = ST & Encoding.ASCII.GetString(BytesReceived, 0, BytesRcvd) ' Convert the received bytes 
                 Loop While Not ST.Contains("login: ")
             End If
@@ -227,12 +229,14 @@ Public Class Telnet
 
                 Do
                     BytesRcvd = tnSocket.Receive(BytesReceived, BytesReceived.Length, 0)  ' Receive the first data.
+                    If BytesRcvd = 0 Then Throw New SocketException(10054) ' The controller closed the connection.
                     RecvString &= Encoding.ASCII.GetString(BytesReceived, 0, BytesRcvd)   ' Convert the received bytes 
                 Loop While Not RecvString.Contains(finalstring)     'Keep doing this until the final string is received.
 
             End If
         Catch ex As Exception
-
+            StokerLog.StatusUpdateError("Telnet failed: " & ex.Message)
+            RecvString = Nothing
         End Try
 
     End Sub
@@ -250,6 +254,7 @@ Public Class Telnet
         Try
             Do
                 BytesRcvd = tnSocket.Receive(BytesReceived, BytesReceived.Length, 0)  ' Receive the first data.
+                If BytesRcvd = 0 Then Throw New SocketException(10054) ' The controller closed the connection.
                 RecvString &= Encoding.ASCII.GetString(BytesReceived, 0, BytesRcvd)   ' Convert the received bytes
             Loop While Not RecvString.Contains(vbCrLf)    ' Keep doing this until the <CR><LF> is received.
         Catch sockete As SocketException

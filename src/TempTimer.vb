@@ -173,7 +173,7 @@ Public Class TempTimer
                     If CycleCount = 0 Then
                         ' Temperature is X and time is Y, so RegVal(target) below gives the time
                         ' at which the target is reached.
-                        StokerLog.PolyReg(counter).XYAdd(FoodTempSingle, Now.ToOADate)
+                        StokerLog.PolyReg(counter).XYAdd(FoodTempSingle, timestamp.ToOADate)
                     End If
 
                     With StokerLog

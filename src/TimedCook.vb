@@ -32,10 +32,10 @@ Public Class TimedCook
             TimedCookUpdateButton.Enabled = True
             Dim runTime
             runTime = Now - StokerLog.StartLogTime
-            ' For example, a period of 90 with runTime.Minutes of 20 shows 70. It goes negative
-            ' once that figure passes the period.
-            TimedCookTriggerTime1.Text = TimedCookPeriod1.Value - runTime.minutes
-            If runTime.Minutes > TimedCookPeriod1.Value Then
+            ' Whole minutes since the start: for example, a period of 90 after 80 minutes shows 10.
+            ' It goes negative once the elapsed time passes the period.
+            TimedCookTriggerTime1.Text = TimedCookPeriod1.Value - Int(runTime.TotalMinutes)
+            If Int(runTime.TotalMinutes) > TimedCookPeriod1.Value Then
                 ' The flag is both set and cleared here, so raising a period past the elapsed
                 ' figure re-arms that step. Red marks a step already reached.
                 StokerLog.TimedFired(1) = True
@@ -51,8 +51,8 @@ Public Class TimedCook
             TimedCookUpdateButton.Enabled = True
             Dim runTime
             runTime = Now - StokerLog.StartLogTime
-            TimedCookTriggerTime2.Text = TimedCookPeriod2.Value - runTime.minutes
-            If runTime.Minutes > TimedCookPeriod2.Value Then
+            TimedCookTriggerTime2.Text = TimedCookPeriod2.Value - Int(runTime.TotalMinutes)
+            If Int(runTime.TotalMinutes) > TimedCookPeriod2.Value Then
                 StokerLog.TimedFired(2) = True
                 TimedCookPeriod2.ForeColor = Color.Red
             Else
@@ -66,8 +66,8 @@ Public Class TimedCook
             TimedCookUpdateButton.Enabled = True
             Dim runTime
             runTime = Now - StokerLog.StartLogTime
-            TimedCookTriggerTime3.Text = TimedCookPeriod3.Value - runTime.minutes
-            If runTime.Minutes > TimedCookPeriod3.Value Then
+            TimedCookTriggerTime3.Text = TimedCookPeriod3.Value - Int(runTime.TotalMinutes)
+            If Int(runTime.TotalMinutes) > TimedCookPeriod3.Value Then
                 StokerLog.TimedFired(3) = True
                 TimedCookPeriod3.ForeColor = Color.Red
             Else
@@ -81,8 +81,8 @@ Public Class TimedCook
             TimedCookUpdateButton.Enabled = True
             Dim runTime
             runTime = Now - StokerLog.StartLogTime
-            TimedCookTriggerTime4.Text = TimedCookPeriod4.Value - runTime.minutes
-            If runTime.Minutes > TimedCookPeriod4.Value Then
+            TimedCookTriggerTime4.Text = TimedCookPeriod4.Value - Int(runTime.TotalMinutes)
+            If Int(runTime.TotalMinutes) > TimedCookPeriod4.Value Then
                 StokerLog.TimedFired(4) = True
                 TimedCookPeriod4.ForeColor = Color.Red
             Else

@@ -4,6 +4,8 @@ Public Class postweb
     ''' or 1 if any step throws. The response body is read but not returned.
     ''' </summary>
     Public Function postWeb(ByVal postdata As String, ByVal url As String) As Object
+        ' Closed on every exit, so a failed post does not keep its pooled connection.
+        Dim response As System.Net.WebResponse = Nothing
         Try
 
             'http://stackoverflow.com/questions/5601141/cannot-post-data-to-site
@@ -25,7 +27,7 @@ Public Class postweb
             ' Close the Stream object.
             dataStream.Close()
             ' Get the response.
-            Dim response As System.Net.WebResponse = request.GetResponse()
+            response = request.GetResponse()
             ' Display the status.
             Console.WriteLine(CType(response, System.Net.HttpWebResponse).StatusDescription)
             ' Get the stream containing content returned by the server.
@@ -43,8 +45,11 @@ Public Class postweb
             Return 0
         Catch ex As Exception
             ' Every failure ends here as 1, from a bad url to an HTTP error status, which
-            ' GetResponse raises as a WebException.
+            ' GetResponse raises as a WebException that carries the response.
+            If TypeOf ex Is System.Net.WebException Then response = CType(ex, System.Net.WebException).Response
             Return 1
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
     End Function
 End Class

@@ -52,6 +52,42 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
+    Public Sub ControllerThatHangsUpEndsTheLoginAndTheRead()
+        Ui.Run(Sub()
+                   Dim main = Ui.Start()
+                   main.URL.Text = "127.0.0.2:18080"
+                   Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Parse("127.0.0.2"), 23)
+                   listener.Start()
+                   ' It hangs up at once, then once it has asked for the login and read it.
+                   Dim peer As New Threading.Thread(Sub()
+                                                        listener.AcceptSocket().Close()
+                                                        Dim second = listener.AcceptSocket()
+                                                        second.Send(Text.Encoding.ASCII.GetBytes("login: "))
+                                                        second.Receive(New Byte(255) {})
+                                                        second.Close()
+                                                    End Sub) With {.IsBackground = True}
+                   peer.Start()
+                   ' A wait that never ends is cut off by closing the socket.
+                   Dim watch = Diagnostics.Stopwatch.StartNew()
+                   Using watchdog As New Threading.Timer(Sub() main.telnet.tnSocket.Close(), Nothing, 20000, 20000)
+                       Assert.False(main.telnet.StartTelnetThread(False))
+                       Assert.False(main.telnet.StartTelnetThread(False))
+                       Assert.Equal("Stoker Failed to start.", main.StatusText.Text)
+
+                       Dim client As New Net.Sockets.Socket(Net.Sockets.AddressFamily.InterNetwork, Net.Sockets.SocketType.Stream, Net.Sockets.ProtocolType.Tcp)
+                       client.Connect(listener.LocalEndpoint)
+                       listener.AcceptSocket().Close()
+                       Threading.Thread.Sleep(200)
+                       client.Blocking = False
+                       main.telnet.tnSocket = client
+                       Assert.False(main.telnet.ReadTelnet())
+                   End Using
+                   listener.Stop()
+                   Assert.InRange(watch.ElapsedMilliseconds, 0, 19000)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HttpOnlyPollsThePageEveryTwentySeconds()
         Ui.Run(Sub()
                    Dim main = Ui.StartAgainstStandIn()
@@ -106,6 +142,18 @@ Public Class ControllerTests
                    Assert.Equal(Global.StokerLog.alarmtype.fire, main.save.ControlProbe2.alarmtype)
                    Assert.Equal(3, main.save.ProbeCount)
                    Assert.Equal("Brisket", main.save.Probe(0).Name.name)
+
+                   ' Quitting from the second window asks once; a second question would get No.
+                   Dim asked = 0
+                   Ui.DialogHandler = Function(form)
+                                          asked += 1
+                                          form.DialogResult = If(asked = 1, DialogResult.Yes, DialogResult.No)
+                                          Return True
+                                      End Function
+                   Ui.Forms.StokerLog2.Close()
+                   Ui.DialogHandler = Nothing
+                   Assert.Equal(1, asked)
+                   Global.StokerLog.StokerLog.Quitting = False
                End Sub)
     End Sub
 
@@ -126,6 +174,13 @@ Public Class ControllerTests
                    Ui.Click(simulate.Simulate)
                    Assert.False(main.simulating)
                    Assert.Equal("Start", main.StartButton.Text)
+
+                   ' A box left empty takes the lowest fire temp.
+                   simulate.SimulateTemp.Focus()
+                   simulate.SimulateTemp.Text = ""
+                   simulate.SimulationFireTemp.Focus()
+                   Assert.Equal("20", simulate.SimulateTemp.Text)
+                   Assert.Equal(20, simulate.SimulationFireTemp.Value)
                End Sub)
     End Sub
 

@@ -24,6 +24,16 @@ Public Class CookTests
                            End Function
     End Sub
 
+    ''' <summary>A type that is no part of a cook; it notes when a file brings one to life.</summary>
+    <Serializable>
+    Public Class NotACook
+        Public Shared Made As Boolean
+        <Runtime.Serialization.OnDeserialized>
+        Private Sub Deserialized(context As Runtime.Serialization.StreamingContext)
+            Made = True
+        End Sub
+    End Class
+
     Private Shared Function Simulate(main As Global.StokerLog.StokerLog) As Stoker_Simulate
         main.SimulateToolStripMenuItem.PerformClick()
         Ui.Click(Ui.Forms.Stoker_Simulate.Simulate)
@@ -56,6 +66,14 @@ Public Class CookTests
                    IO.File.WriteAllText(file, "not a cook")
                    Ui.Start(file)
                    Assert.Equal({"Can't open/read file " & file}, Ui.Messages)
+
+                   ' A cook file holding another kind of object is refused before that object is made.
+                   Using stream = IO.File.Create(file)
+                       Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(stream, New NotACook())
+                   End Using
+                   Ui.Start(file)
+                   Assert.Equal({"Can't open/read file " & file}, Ui.Messages)
+                   Assert.False(NotACook.Made)
                End Sub)
     End Sub
 
@@ -103,6 +121,21 @@ Public Class CookTests
                    main.FireTarget.Text = "225"
                    Ui.Pump(1500)
                    Assert.Equal("225", main.FireTarget.Text)
+
+                   ' Periods changed 90 minutes into the cook count all the minutes since the start.
+                   main.StartLogTime = Now.AddMinutes(-90)
+                   main.TimedCookToolStripMenuItem.PerformClick()
+                   steps = Ui.Forms.TimedCook
+                   steps.TimedCookPeriod1.Value = 100
+                   Assert.Equal("10", steps.TimedCookTriggerTime1.Text)
+                   Assert.False(main.TimedFired(1))
+                   steps.TimedCookPeriod2.Value = 60
+                   Assert.True(main.TimedFired(2))
+                   steps.TimedCookPeriod3.Value = 95
+                   Assert.Equal("5", steps.TimedCookTriggerTime3.Text)
+                   steps.TimedCookPeriod4.Value = 45
+                   Assert.Equal(Color.Red, steps.TimedCookPeriod4.ForeColor)
+                   steps.Close()
                    Ui.Click(simulator.Simulate)
                End Sub)
     End Sub
@@ -209,6 +242,9 @@ Public Class CookTests
                    main.Settings.SetLogFile(chosen)
                    main.Settings.ReadSettings()
                    Assert.Equal(chosen, main.save.LogFile)
+                   Registry.CurrentUser.OpenSubKey("Software\SelleVan Software\StokerLog", True).DeleteValue("LogFile")
+                   main.Settings.ReadSettings()
+                   Assert.Equal(Path.Combine(Ui.Home, "StokerLog.log"), main.save.LogFile.Replace("\", "/"))
                    Assert.Equal(350, main.zg1.GraphPane.YAxis.Scale.Max)
                    Assert.Equal(40, main.zg1.GraphPane.YAxis.Scale.Min)
                    Assert.Equal(Color.FromArgb(0, 0, 255).ToArgb(), CInt(Registry.GetValue(Key & "\Graph", "FanColor", Nothing)))
@@ -246,6 +282,13 @@ Public Class CookTests
                    Next
                    main.TempTimer.ProcessString("3A0000116F13F730: 3 25 77 -7.5 0.2 1 0.8 23.3 150.0 " & vbCrLf, Now)
                    Assert.Equal(Date.FromOADate(start + 90 / 1440.0).ToString(), row.ETA.Text)
+
+                   ' Readings brought in later, as a replay does, are fitted at their own times.
+                   Dim earlier = Now.AddHours(-5)
+                   For i = 0 To 119
+                       main.TempTimer.ProcessString("7C0000116F0FB530: 3 25 77 -7.5 0.2 1 0.8 23.3 " & (100 + i) & ".0 " & vbCrLf, earlier.AddMinutes(i))
+                   Next
+                   Assert.InRange(main.PolyReg(0).RegVal(219), earlier.AddMinutes(118).ToOADate(), earlier.AddMinutes(120).ToOADate())
                End Sub)
     End Sub
 
@@ -297,6 +340,12 @@ Public Class CookTests
 
                    main.RemoveCaption(Nothing, EventArgs.Empty)
                    Assert.Empty(notes())
+
+                   ' A long cook writes many automatic notes, each with its arrow.
+                   For i = 1 To 60
+                       Ui.Forms.CaptionEditForm.WriteCaption("Lid Opened", Color.Red, 200, Now)
+                   Next
+                   Assert.Equal(60, pane.GraphObjList.OfType(Of ZedGraph.TextObj)().Count(Function(t) t.Text = "Lid Opened"))
                End Sub)
     End Sub
 

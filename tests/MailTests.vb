@@ -49,13 +49,22 @@ Public Class MailTests
     Public Sub BadAddressSendsNothingAndDoesNotBlockTheNextMail()
         Ui.Run(Sub()
                    Dim smtp = Server()
-                   Ui.Start()
+                   Dim main = Ui.Start()
                    Mail.SMPTHost = "127.0.0.1"
                    Mail.PortNumber = 2526
                    Mail.SendTo = "not an address"
                    Dim before = smtp.Count()
                    Assert.Equal("Send field wrong", Mail.SendMail("report", "subject", Nothing))
                    Mail.SendTo = "pitmaster@localhost"
+                   Mail.From = ""
+                   Assert.Equal("From field wrong", Mail.SendMail("report", "subject", Nothing))
+                   Mail.From = "stokerlog@localhost"
+
+                   ' A server that can't be reached is reported when the send ends.
+                   Mail.PortNumber = 2527
+                   Assert.Equal("", Mail.SendMail("lost", "none", Nothing))
+                   Assert.True(Ui.WaitFor(Function() main.StatusText.Text.StartsWith("Email failed: "), 10000))
+                   Mail.PortNumber = 2526
                    Assert.Equal("", Mail.SendMail("first", "one", Nothing))
                    Assert.Equal("", Mail.SendMail("second", "two", Nothing))
                    Assert.True(Ui.WaitFor(Function() smtp.Count() > before, 5000))

@@ -55,6 +55,12 @@ Public Class ParsingTests
                    main.TempTimer.ProcessString("7C0000116F0FB530: 3 25 77 -7.5 0.2 1 0.8 23.3 150.5" & vbCrLf, Now)
                    Assert.Equal(150.5F, main.save.Probe(0).Current.value)
                    Assert.Equal("150.5", main.probedisplaypointer(0).CurrentTemp.Text)
+
+                   ' Whole lines are taken from what the stream brought; a partial last line waits.
+                   main.telnet.RecvString = "7C0000116F0FB530: 3 25 77 -7.5 0.2 1 0.8 23.3 151.5 " & vbCrLf & "3A0000116F13F730: 3 25 77 -7.5 0.2 1 0.8 23.3 99.5 " & vbCrLf & "7C0000116F0FB5"
+                   Assert.True(main.telnet.ProcessReceviedString())
+                   Assert.Equal(151.5F, main.save.Probe(0).Current.value)
+                   Assert.Equal("7C0000116F0FB5", main.telnet.RecvString)
                End Sub)
     End Sub
 
