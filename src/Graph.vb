@@ -22,7 +22,7 @@ Module Graph
                 If timestamp.ToOADate >= StokerLog2.zg2.GraphPane.XAxis.Scale.Max Then
                     StokerLog2.zg2.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, (timestamp.ToOADate - StokerLog2.zg2.GraphPane.XAxis.Scale.Min) * 100000 * 0.1, timestamp).ToOADate
                     .updateXaxis = 0
-                    .zg1.AxisChange()
+                    StokerLog2.zg2.AxisChange()
                 End If
             End If
 

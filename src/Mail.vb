@@ -16,8 +16,8 @@ Public Class Mail
     Shared message As MailMessage
     Public Shared MailLogActive As Boolean = False
     ''' <summary>
-    ''' Only one message may be in flight. While this is False, SendMail returns "" without sending,
-    ''' so a report or alarm arriving then is dropped.
+    ''' Only one message may be in flight. While this is False, SendMail returns "Email busy" without
+    ''' sending, so a report or alarm arriving then is dropped.
     ''' </summary>
     Shared messagesent = True
 
@@ -32,8 +32,7 @@ Public Class Mail
 
     Public Shared Function SendMail(ByVal mymessage As String, ByVal [subject] As String, ByVal file As String)
 
-        ' A skipped send returns "", the same as success.
-        If messagesent = False Then Return ""
+        If messagesent = False Then Return "Email busy"
 
         messagesent = False
 
@@ -85,6 +84,7 @@ Public Class Mail
             client.SendAsync(message, message)
         Catch failed As Exception
             messagesent = True
+            message.Dispose()
             StokerLog.StatusUpdate("Email failed: " & failed.ToString)
             Return "Email failed: " & failed.ToString
         End Try
@@ -143,7 +143,9 @@ Public Class Mail
                 FileName = IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "stokerlog.jpg")
                 Try
 
-                    StokerLog.zg1.GraphPane.GetImage.Save(FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Using graphImage As System.Drawing.Image = StokerLog.zg1.GraphPane.GetImage
+                        graphImage.Save(FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    End Using
 
                     GraphSent += 1
                 Catch ex As Exception
@@ -193,8 +195,12 @@ Public Class Mail
                 MailText = MailText & "Probe(" & .Probe(ProbeCounter).Name.name.Trim(" ") & ") =" & .Probe(ProbeCounter).Current.value & "/" & .Probe(ProbeCounter).Target.value & vbCrLf
             Next
         End With
-        SendMail(MailText, "Alarm: " & AlarmString, Nothing)
-        StokerLog.StatusUpdate("Email alarm sent.")
+        Dim result As String = SendMail(MailText, "Alarm: " & AlarmString, Nothing)
+        If result = "" Then
+            StokerLog.StatusUpdate("Email alarm sent.")
+        Else
+            StokerLog.StatusUpdateError("Email alarm not sent: " & result)
+        End If
     End Sub
 
 End Class

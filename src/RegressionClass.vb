@@ -73,6 +73,7 @@ Public Class RegressionClass
     ''' Returns 0 when there is no estimate; otherwise it returns an OLE Automation date.
     ''' </summary>
     Public Function ComputeRegression(ByVal target As Double) As Double
+        If regressioncount < 2 Then Return 0
         Dim sigmaDateTemp2 As Double = sigmaDateTemp - sigmaTemp * sigmaDate / regressioncount
         Dim sigmaTempSquared2 As Double = sigmaTempSquared - sigmaTemp * sigmaTemp / regressioncount
         If sigmaTempSquared2 = 0 Then

@@ -131,7 +131,7 @@ Partial Public Class StokerLog
         'SimulateToolStripMenuItem
         '
         Me.SimulateToolStripMenuItem.Name = "SimulateToolStripMenuItem"
-        Me.SimulateToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.SimulateToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.M), System.Windows.Forms.Keys)
         Me.SimulateToolStripMenuItem.Size = New System.Drawing.Size(238, 22)
         Me.SimulateToolStripMenuItem.Text = "Simulate..."
         '

@@ -62,7 +62,7 @@ Partial Public Class StokerLog
         Me.save.BlowerPair = New ProbeNamePair
         Me.save.BlowerPair2 = New ProbeNamePair
 
-        Me.save.BlowerPair.SerialNum = (Me.save.BlowerPair2.name = "")
+        Me.save.BlowerPair.SerialNum = ""
         Me.save.ControlProbe.Name.name = "No Control"
         Me.save.ControlProbe2.Name.name = "No Control"
 
@@ -120,6 +120,7 @@ Partial Public Class StokerLog
 
             gr.DrawImage(img, New System.Drawing.Rectangle(0, 0, bmp.Width, bmp.Height), _
              0, 0, img.Width, img.Height, System.Drawing.GraphicsUnit.Pixel)
+            gr.Dispose()
             ' The source image can be disposed once it is drawn into bmp. The JPEG goes to the
             ' current working directory.
             img.Dispose()

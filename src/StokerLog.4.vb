@@ -54,11 +54,14 @@ Partial Public Class StokerLog
         ''write reply into configuration file - replaces existing stoker_replay_config file
         directory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         ' The writer opens in append mode, so the old file is deleted first to leave only this
-        ' page. On replay the page is read from this same file and written back unchanged.
-        File.Delete(directory & "\stoker_replay_config.txt")
-        mystreamwriter = New StreamWriter(directory & "\stoker_replay_config.txt", True)
-        mystreamwriter.Write(v)
-        mystreamwriter.Close()
+        ' page. On replay the page is read from this same file and written back unchanged. A page
+        ' without the "Control Sensors" tag, which fails below, leaves the last good page in place.
+        If v.IndexOf("Control Sensors") >= 0 Then
+            File.Delete(directory & "\stoker_replay_config.txt")
+            mystreamwriter = New StreamWriter(directory & "\stoker_replay_config.txt", True)
+            mystreamwriter.Write(v)
+            mystreamwriter.Close()
+        End If
 
         ' TARGET TEMPERATURE OF THE FIRE (CONTROL PROBE)
         currentpos = v.IndexOf("Available Blowers")
@@ -80,7 +83,6 @@ Partial Public Class StokerLog
 
 
         currentpos = v.IndexOf("Control Sensors")
-        ' The replay file has already been overwritten when this check fails.
         If currentpos < 0 Then
             StatusUpdateError("Stoker response invalid (no Control Sensor tag)")
             Return False
@@ -146,7 +148,7 @@ Partial Public Class StokerLog
                 currentpos = v.IndexOf("<td>", currentpos) + 4
                 startpos = v.IndexOf("<", currentpos)
                 save.ControlProbe2.Current.value = v.Substring(currentpos, startpos - currentpos)
-                StokerLog2.FireCurrent2.Text = save.ControlProbe.Current.value
+                StokerLog2.FireCurrent2.Text = save.ControlProbe2.Current.value
                 FindValuePair(v, save.ControlProbe2.Target, currentpos)
                 StokerLog2.FireTarget2.Text = save.ControlProbe2.Target.value
 

@@ -237,7 +237,7 @@ Partial Public Class StokerLog
         ElseIf actual < Itemp - simulateerror Then
             ' For example, 250 toward 300 rises 50/250, which is 0.2 degrees.
             actual += (Itemp - actual) / actual
-        ElseIf Not (Rnd() < 0.9 And (actual > Itemp - 5 & actual < Itemp + 5)) Then
+        ElseIf Not (Rnd() < 0.9 And (actual > Itemp - 5 And actual < Itemp + 5)) Then
             'Add errors
             'Best case we should match the scope which shows usually a wandering error of 1 to 3 degrees
             'The scope also shows random errors of 13 degrees or so, but not too often
@@ -279,7 +279,7 @@ Partial Public Class StokerLog
             TempTimer.ProcessString(s, Now)
         End If
         If actual3 < actual Then
-            actual3 += (actual - actual3) / actual2 / 4
+            actual3 += (actual - actual3) / actual3 / 4
             s = "3A0000116F13F730: 3 25 77 -7.5 0.2 1 0.8 23.3 " & CInt(actual3) & " " & vbCrLf
             TempTimer.ProcessString(s, Now)
         End If

@@ -254,6 +254,7 @@ Partial Public Class StokerLog
             End If
         Next
 
+        gfx.Dispose()
     End Sub
 
     Public Sub EditCaption(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -279,6 +280,7 @@ Partial Public Class StokerLog
             End If
         End If
 
+        gfx.Dispose()
     End Sub
     Public Sub MoveCaption(ByVal sender As Object, ByVal e As MouseEventArgs)
 
@@ -351,6 +353,7 @@ Partial Public Class StokerLog
                 CaptionEditForm.WhichGraph.Update()
             End If
         End If
+        gfx.Dispose()
     End Sub
 
     Public Sub FlipCaption(ByVal sender As Object, ByVal e As MouseEventArgs)
@@ -378,6 +381,7 @@ Partial Public Class StokerLog
                 CaptionEditForm.WhichGraph.Update()
             End If
         End If
+        gfx.Dispose()
     End Sub
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged

@@ -64,6 +64,7 @@ Partial Public Class StokerLog
             Application.DoEvents()
             StokerStart(False)
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
             Recalling = False
             MsgBox("Sorry. There is no recent cook to recall from.")
         End Try

@@ -190,6 +190,7 @@ Public Class Telnet
         Try
             tnSocket.Connect(ep)                                                    ' Connect to the remote endpoint.
         Catch ex As SocketException
+            tnSocket.Close()
             Return False
         End Try
 

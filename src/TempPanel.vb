@@ -7,7 +7,12 @@ Public Class TempPanel
     Public Shared Function FireColor(ByVal current As Integer, ByVal target As Integer)
         Dim pb As Integer
         If current < target Then                                             'Below target state
-            pb = (CInt((target - current) / target * 100))
+            If target <> 0 Then
+                pb = (CInt((target - current) / target * 100))
+            Else
+                ' A target of 0 means off; a reading below it shows DarkBlue.
+                pb = 11
+            End If
             If pb < 5 Then
                 Return Color.Gray
             ElseIf pb < 10 Then

@@ -137,7 +137,7 @@ Public Class TempTimer
                 .FireControl2.checkfireStatus(.save.ControlProbe2, StokerLog2.StabilityLabel2, StokerLog2.FireVar2)
                 If StokerLog2.Control2GraphCheck.Checked Then
                     AddSampleToGraph(StokerLog2.zg2, StokerLog2.zg2.GraphPane.CurveList(0), timestamp, .save.ControlProbe2.Current.value)
-                    StokerLog2.maxtemp2 = Math.Max(StokerLog.maxtemp, .save.ControlProbe2.Current.value + 20)
+                    StokerLog2.maxtemp2 = Math.Max(StokerLog2.maxtemp2, .save.ControlProbe2.Current.value + 20)
                 End If
 
                 If .FireControl2.GetFanLevel(recvstring) Then

@@ -61,6 +61,7 @@ Public Class Twitter2
 
         Try
             Dim statusResponse As TwitterResponse(Of TwitterStatus) = TwitterStatus.Update(tokens, message)
+            WhenUpdateIsCompleted(statusResponse)
         Catch ex As Exception
             TwitterForm.TwitterStatusTextBox.ForeColor = Drawing.Color.Red
             TwitterForm.TwitterStatusTextBox.Text = "Error: " & ex.Message
@@ -96,6 +97,8 @@ Public Class Twitter2
 
     Public Shared Sub WhenUpdateIsCompleted(ByVal updateResponse As TwitterResponse(Of TwitterStatus))
         If updateResponse.Result <> RequestResult.Success Then
+            TwitterForm.TwitterStatusTextBox.ForeColor = Drawing.Color.Red
+            TwitterForm.TwitterStatusTextBox.Text = "Error: " & updateResponse.Result.ToString
         End If
     End Sub
 End Class

@@ -218,7 +218,11 @@ Public Class FireControl
                     temp = CInt(recvstring.Substring(i + 3, 2).Trim(" "c))
                     ' Debug Off:
                     i = recvstring.IndexOf("off:")
-                    temp2 = CInt(recvstring.Substring(i + 4, 2).Trim(" "c))
+                    If i > 0 Then
+                        temp2 = CInt(recvstring.Substring(i + 4, 2).Trim(" "c))
+                    Else
+                        temp2 = 0
+                    End If
 
                     ' On 1 with off 0 means the fan runs continuously.
                     If temp = 1 And temp2 = 0 Then

@@ -66,7 +66,7 @@ Public Class MailTests
                    Assert.True(Ui.WaitFor(Function() main.StatusText.Text.StartsWith("Email failed: "), 10000))
                    Mail.PortNumber = 2526
                    Assert.Equal("", Mail.SendMail("first", "one", Nothing))
-                   Assert.Equal("", Mail.SendMail("second", "two", Nothing))
+                   Assert.Equal("Email busy", Mail.SendMail("second", "two", Nothing))
                    Assert.True(Ui.WaitFor(Function() smtp.Count() > before, 5000))
                    Ui.Pump(500)
                    Assert.Equal(before + 1, smtp.Count())
