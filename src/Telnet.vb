@@ -148,7 +148,7 @@ Public Class Telnet
         Do
             Dim lineend As Integer = Str.IndexOf(vbCrLf, linestart)
             If lineend < 0 Then      'Don't see the End just get out of here
-                StokerLog.telnet.RecvString = Str.Substring(linestart)  ' Only the partial line is kept,
+                StokerLog.telnet.RecvString = Str.Substring(linestart)  ' Keep only the unfinished line
                 Return True          'and wait for it to complete
             End If
 
