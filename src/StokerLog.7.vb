@@ -311,7 +311,7 @@ Partial Public Class StokerLog
         Dim gfx As System.Drawing.Graphics = Me.CreateGraphics
 
         If MoveText = True Then
-            thePane.ReverseTransform(mousePt, x1, x2, y1, y2)
+            thePane.ReverseTransform(mousePt, x1, y1)
             theCaption.Location.Y = y1
             theCaption.Location.X = x1
 
