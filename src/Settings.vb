@@ -224,8 +224,8 @@ Public Class Settings
     End Sub
 
     Public Shared Sub SaveTwitterSettings()
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SelleVan Software\StokerLog\Twitter", "SavedToken", Twitter2.SavedToken)
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SelleVan Software\StokerLog\Twitter", "SavedTokenSecret", Twitter2.SavedTokenSecret)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SelleVan Software\StokerLog\Twitter", "SavedToken", If(Twitter2.SavedToken, ""))
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SelleVan Software\StokerLog\Twitter", "SavedTokenSecret", If(Twitter2.SavedTokenSecret, ""))
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SelleVan Software\StokerLog\Twitter", "Interval", StokerLog.Settings.TwitterInterval)
 
     End Sub

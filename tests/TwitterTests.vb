@@ -22,6 +22,9 @@ Public Class TwitterTests
                    Dim timeline = Path.Combine(Ui.Home, "twitter_timeline.txt")
                    IO.File.Delete(timeline)
                    Dim main = Ui.Start()
+                   ' Done before any PIN has given tokens.
+                   main.TwitterSettingsToolStripMenuItem.PerformClick()
+                   Ui.Forms.TwitterForm.TwitterClose.PerformClick()
                    main.TwitterSettingsToolStripMenuItem.PerformClick()
                    Dim settings = Ui.Forms.TwitterForm
                    GetPin(settings)
