@@ -27,7 +27,7 @@ Partial Public Class StokerLog
             StartLogTime = DateTime.Parse(StartTime)
             zg1.GraphPane.XAxis.Scale.Min = DateTime.Parse(StartTime).ToOADate
             ' The first view spans 600 seconds, ten minutes from the start.
-            zg1.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, 600, DateTime.Parse(StartTime)).ToOADate
+            zg1.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, GraphHorizontalTime, DateTime.Parse(StartTime)).ToOADate
             zg1.AxisChange()
             zg1.Invalidate()
             zg1.Refresh()

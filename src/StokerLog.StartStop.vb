@@ -11,7 +11,7 @@ Partial Public Class StokerLog
         ' times.
         AxWindowsMediaPlayer.settings.autoStart = False
         AxWindowsMediaPlayer.settings.playCount = 5
-        Win32.SetErrorMode1(1) 'disable popup errors
+        Win32.SetErrorMode1(SEM_FAILCRITICALERRORS) 'disable popup errors
         Me.CreateGraph(Me.zg1)
 
 

@@ -296,7 +296,7 @@ Partial Public Class StokerLog
         save.CurrentFile.Substring(0, save.CurrentFile.IndexOf(".")) & " started at: " & CStr(Now)
         zg1.GraphPane.XAxis.Scale.Min = Now.ToOADate
         ' The starting view is a 10-minute window.
-        zg1.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, 600, Now).ToOADate
+        zg1.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, GraphHorizontalTime, Now).ToOADate
         If save.probecount > 0 Then
             Dim i As Integer
             For i = 0 To save.probecount - 1

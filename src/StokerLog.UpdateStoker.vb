@@ -85,7 +85,7 @@ Partial Public Class StokerLog
 
         ' The visible time window starts now and spans 600 seconds, which is ten minutes. It
         ' replaces the Min set earlier and must come before AxisChange.
-        ZedGraphControl.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, 60 * 10, Now).ToOADate
+        ZedGraphControl.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, GraphHorizontalTime, Now).ToOADate
         ZedGraphControl.GraphPane.XAxis.Scale.Min = Now.ToOADate
 
         ' Calculate the Axis Scale Ranges
@@ -156,7 +156,7 @@ Partial Public Class StokerLog
         ZedGraphControl.IsShowPointValues = True
 
 
-        ZedGraphControl.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, 60 * 10, Now).ToOADate
+        ZedGraphControl.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, GraphHorizontalTime, Now).ToOADate
         ZedGraphControl.GraphPane.XAxis.Scale.Min = Now.ToOADate
 
 
