@@ -4,12 +4,12 @@ Public Class Advanced
     ''' Runs on Leave, not on each keystroke, so the text is parsed and stored once, when focus
     ''' moves away.
     ''' </summary>
-    Private Sub AutoLidTempDrop_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoLidTempDrop.Leave
+    Private Sub AutoLidTempDrop_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoLidTempDrop.Leave
         StokerLog.lid.AutoLidTempDrop = StokerLog.StringToInt(AutoLidTempDrop.Text)
         StokerLog.Settings.SetLidTemp(StokerLog.lid.AutoLidTempDrop)
     End Sub
 
-    Private Sub KeepWarmPercent_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles KeepWarmPercent.Leave
+    Private Sub KeepWarmPercent_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles KeepWarmPercent.Leave
         StokerLog.KeepWarmPercent = StokerLog.StringToInt(KeepWarmPercent.Text)
         StokerLog.Settings.SetKeepWarmPercent(StokerLog.KeepWarmPercent)
     End Sub
@@ -32,7 +32,7 @@ Public Class Advanced
         Me.Hide()
     End Sub
 
-    Private Sub LogFile_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LogFile.Leave
+    Private Sub LogFile_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles LogFile.Leave
         StokerLog.Settings.SetLogFile(LogFile.Text)
         StokerLog.save.LogFile = LogFile.Text
 
@@ -64,6 +64,6 @@ Public Class Advanced
         StokerLog.Settings.SetLogFile(LogFile.Text)
     End Sub
 
-    Private Sub AutoLidTempDrop_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoLidTempDrop.TextChanged
+    Private Sub AutoLidTempDrop_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoLidTempDrop.TextChanged
     End Sub
 End Class

@@ -75,7 +75,7 @@ Public Class GraphSettingsForm
 
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MaxTempSetting.Leave
+    Private Sub MaxTempSetting_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MaxTempSetting.Leave
 
     End Sub
 

@@ -6,17 +6,17 @@ Partial Public Class StokerLog
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub FireLow_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FireLow.Leave
+    Private Sub FireLow_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FireLow.Leave
         FireLow.Text = ConvertStringValue(save.ControlProbe.LowSet.value, FireLow.Text)
         alarms.CheckAlarmsOff()
     End Sub
 
-    Private Sub FireHigh_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FireHigh.Leave
+    Private Sub FireHigh_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FireHigh.Leave
         FireHigh.Text = ConvertStringValue(save.ControlProbe.HighSet.value, FireHigh.Text)
         alarms.CheckAlarmsOff()
     End Sub
 
-    Private Sub FireTarget_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FireTarget.Leave
+    Private Sub FireTarget_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FireTarget.Leave
         FireTarget.Text = ConvertStringValue(save.ControlProbe.Target.value, FireTarget.Text)
     End Sub
 
@@ -158,7 +158,7 @@ Partial Public Class StokerLog
     End Sub
 
 
-    Private Sub CheckBox5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoLidDetection.CheckedChanged
+    Private Sub AutoLidDetection_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoLidDetection.CheckedChanged
         If (AutoLidDetection.Checked = False) Then
             lid.UnChecked()
         End If
@@ -431,7 +431,7 @@ Partial Public Class StokerLog
     End Sub
 
 
-    Private Sub URL_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles URL.Leave
+    Private Sub URL_Leave_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles URL.Leave
         Settings.SetIPAddress(URL.Text)
     End Sub
 

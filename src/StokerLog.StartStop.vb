@@ -327,7 +327,7 @@ Partial Public Class StokerLog
 
     End Sub
 
-    Private Sub URL_TextChanged(sender As Object, e As EventArgs) Handles URL.Leave
+    Private Sub URL_Leave(sender As Object, e As EventArgs) Handles URL.Leave
         Me.save.StokerURL = URL.Text
 
         ' The flag stops the threshold line from being removed twice.

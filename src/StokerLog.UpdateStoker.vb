@@ -180,7 +180,7 @@ Partial Public Class StokerLog
         Dim helpfile As String = "StokerLog Help.htm"
         System.Windows.Forms.Help.ShowHelp(Me, filepath & "\" & helpfile)
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateStokerButton.Click
+    Private Sub UpdateStokerButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateStokerButton.Click
         StatusUpdate("Saving settings...")
         CreatePostString()
         Dim mycursor As Cursor = Me.Cursor
@@ -396,7 +396,7 @@ Partial Public Class StokerLog
     End Sub
 
 
-    Private Sub RadioButton1_Checked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.Click
+    Private Sub RadioButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.Click
         save.ControlProbe.alarmtype = alarmtype.none
         FireLow.Hide()
         FireHigh.Hide()
@@ -404,7 +404,7 @@ Partial Public Class StokerLog
         alarms.firealarm = False
         alarms.CheckAlarmsOff()
     End Sub
-    Private Sub RadioButton3_Checked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.Click
+    Private Sub RadioButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.Click
         save.ControlProbe.alarmtype = alarmtype.fire
         FireLow.Text = save.ControlProbe.LowSet.value
         FireHigh.Text = save.ControlProbe.HighSet.value

@@ -105,7 +105,7 @@ Public Class StokerLog2
     End Sub
 
 
-    Private Sub zg1_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles zg2.Click
+    Private Sub zg2_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles zg2.Click
         CaptionEditForm.WhichGraph = zg2
         StokerLog.FlipCaption(sender, e)
     End Sub

@@ -20,7 +20,7 @@ Public Class Stoker_Simulate
     ''' TrackBar.Value throws outside its range. For example, 1500 becomes 1000, and an empty box or
     ''' text that is not a number becomes 20.
     ''' </summary>
-    Private Sub SimulateTemp_TextChanged(sender As Object, e As EventArgs) Handles SimulateTemp.Leave
+    Private Sub SimulateTemp_Leave(sender As Object, e As EventArgs) Handles SimulateTemp.Leave
         SimulateTemp.Text = Val(SimulateTemp.Text)
         If CDbl(SimulateTemp.Text) < 20 Then
             SimulateTemp.Text = 20

@@ -3,7 +3,7 @@
 ''' </summary>
 Public Class TempPanel2
 
-    Private Sub Temp_Popup2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub TempPanel2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 End Class

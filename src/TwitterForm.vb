@@ -25,7 +25,7 @@ Public Class TwitterForm
 
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles TwitterGetPinButton.Click
+    Private Sub TwitterGetPinButton_Click(sender As System.Object, e As System.EventArgs) Handles TwitterGetPinButton.Click
         Twitter2.TwittInitialize()
     End Sub
 
