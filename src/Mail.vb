@@ -100,8 +100,8 @@ Public Class Mail
         Static GraphSent As Integer = 0
         Static AttachFileName As String = ""
         Static LogNumber As Integer = 1
-        Dim MsgPath As String = Nothing
-        Dim MsgSubPath As String = Nothing
+        Dim MsgBody As String = Nothing
+        Dim MsgSubject As String = Nothing
         Dim ProbeCounter As Integer
 
 
@@ -117,16 +117,16 @@ Public Class Mail
         LogNumber += 1
 
         With StokerLog.save
-            MsgPath = "Fire Current/Target =" & .ControlProbe.Current.value & "/" & .ControlProbe.Target.value & vbCrLf
+            MsgBody = "Fire Current/Target =" & .ControlProbe.Current.value & "/" & .ControlProbe.Target.value & vbCrLf
             If StokerLog.SecondWindowUp = True Then
-                MsgPath = MsgPath & "Fire 2 Current/Target=" & .ControlProbe2.Current.value & "/" & .ControlProbe2.Target.value & vbCrLf
+                MsgBody = MsgBody & "Fire 2 Current/Target=" & .ControlProbe2.Current.value & "/" & .ControlProbe2.Target.value & vbCrLf
             End If
             ' Add probe information
             For ProbeCounter = 0 To .ProbeCount - 1
-                MsgPath = MsgPath & "Probe(" & .Probe(ProbeCounter).Name.name.Trim(" ") & ") =" & .Probe(ProbeCounter).Current.value & "/" & .Probe(ProbeCounter).Target.value & vbCrLf
+                MsgBody = MsgBody & "Probe(" & .Probe(ProbeCounter).Name.name.Trim(" ") & ") =" & .Probe(ProbeCounter).Current.value & "/" & .Probe(ProbeCounter).Target.value & vbCrLf
             Next
         End With
-        MsgSubPath = "Probe(" & StokerLog.save.Probe(0).Name.name.Trim(" ") & ") = " & StokerLog.save.Probe(0).Current.value & "/" & StokerLog.save.Probe(0).Target.value
+        MsgSubject = "Probe(" & StokerLog.save.Probe(0).Name.name.Trim(" ") & ") = " & StokerLog.save.Probe(0).Current.value & "/" & StokerLog.save.Probe(0).Target.value
 
         Dim ResultMessage As String = Nothing
         Dim FileName As String = Nothing
@@ -160,7 +160,7 @@ Public Class Mail
         LogMessageCount += 1
 
         ' The SendMail result is not checked. ResultMessage reflects only the graph save.
-        SendMail(MsgPath, MsgSubPath, FileName)
+        SendMail(MsgBody, MsgSubject, FileName)
 
 
 

@@ -31,7 +31,7 @@ Public Class RegressionClass
     End Sub
     Public Sub ComputeRegression(ByVal target As Double, ByRef ETABox As TextBox)
         If regressioncount < 2 Then Exit Sub
-        Dim xx As Double = sigmaDateTemp - sigmaTemp * sigmaDate / regressioncount
+        Dim Sumdatetemp As Double = sigmaDateTemp - sigmaTemp * sigmaDate / regressioncount
         Dim Sumsqtemp As Double = sigmaTempSquared - sigmaTemp * sigmaTemp / regressioncount
         If Sumsqtemp = 0 Then
             ETABox.ForeColor = Color.Black
@@ -41,7 +41,7 @@ Public Class RegressionClass
 
         ' The slope is in days per degree. A rise of 1 degree every 6 minutes gives 0.1/24, about
         ' 0.0042. Below 0.000001 the probe is flat or cooling, and no ETA is shown.
-        Dim slope As Double = xx / Sumsqtemp
+        Dim slope As Double = Sumdatetemp / Sumsqtemp
         If slope < 0.000001 Then
             ETABox.ForeColor = Color.Black
             ETABox.Text = ""

@@ -237,12 +237,12 @@ Public Class Settings
     End Sub
 
     ''' <summary>
-    ''' ProbeName is the full value name read by ReadGraphSettings, such as "Probe3Color" or
+    ''' ValueName is the full value name read by ReadGraphSettings, such as "Probe3Color" or
     ''' "FanColor". A Double is stored as a string, and CInt parses it back on load.
     ''' </summary>
-    Public Sub SetProbeColor(ByVal ProbeName As String, ByVal value As Double)
+    Public Sub SetProbeColor(ByVal ValueName As String, ByVal value As Double)
         Dim regkey As String = "HKEY_CURRENT_USER\Software\SelleVan Software\StokerLog\Graph"
-        My.Computer.Registry.SetValue(regkey, ProbeName, value)
+        My.Computer.Registry.SetValue(regkey, ValueName, value)
     End Sub
 
     Public Sub setmax(maxtemp As Integer)
@@ -273,8 +273,8 @@ Public Class Settings
         My.Computer.Registry.SetValue(MyRegistryPath, "LidOpenTempDrop", temp)
     End Sub
     'Set Keep Warm Percentage
-    Public Sub SetKeepWarmPercent(ByVal speed As Integer)
-        My.Computer.Registry.SetValue(MyRegistryPath, "KeepWarmPercent", speed)
+    Public Sub SetKeepWarmPercent(ByVal percent As Integer)
+        My.Computer.Registry.SetValue(MyRegistryPath, "KeepWarmPercent", percent)
     End Sub
 
     Public Sub SetLogFile(ByVal filename As String)

@@ -5,8 +5,7 @@ Imports System.Drawing.Drawing2D
 Partial Public Class StokerLog
     Inherits System.Windows.Forms.Form
 
-    Private t As Single
-    Private v As String
+    Private page As String
 
     Private Function ReadStoker(ByVal timestamp As DateTime) As Boolean
         Dim directory As String
@@ -21,12 +20,12 @@ Partial Public Class StokerLog
         If simulating Then
             'read local file simulating Stoker
             mystreamreader = New StreamReader(Application.StartupPath & "\192_168_1_9_html.txt", True)
-            v = mystreamreader.ReadToEnd()
+            page = mystreamreader.ReadToEnd()
             mystreamreader.Close()
         ElseIf Recalling Then
             'read local file for Stoker config from last successful read - replacement when replaying existing log file
             mystreamreader = New StreamReader(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\stoker_replay_config.txt", True)
-            v = mystreamreader.ReadToEnd()
+            page = mystreamreader.ReadToEnd()
             mystreamreader.Close()
         Else
             'read from Stoker please
@@ -39,7 +38,7 @@ Partial Public Class StokerLog
                 Dim mywebrequest As WebRequest = WebRequest.Create("http://" & save.StokerURL)
                 Dim myWebResponse As WebResponse = mywebrequest.GetResponse
                 mystreamreader = New StreamReader(myWebResponse.GetResponseStream())
-                v = mystreamreader.ReadToEnd()
+                page = mystreamreader.ReadToEnd()
                 myWebResponse.Close()
                 mystreamreader = Nothing
                 Me.Cursor = oldcursor
@@ -56,25 +55,25 @@ Partial Public Class StokerLog
         ' The writer opens in append mode, so the old file is deleted first to leave only this
         ' page. On replay the page is read from this same file and written back unchanged. A page
         ' without the "Control Sensors" tag, which fails below, leaves the last good page in place.
-        If v.IndexOf("Control Sensors") >= 0 Then
+        If page.IndexOf("Control Sensors") >= 0 Then
             File.Delete(directory & "\stoker_replay_config.txt")
             mystreamwriter = New StreamWriter(directory & "\stoker_replay_config.txt", True)
-            mystreamwriter.Write(v)
+            mystreamwriter.Write(page)
             mystreamwriter.Close()
         End If
 
         ' TARGET TEMPERATURE OF THE FIRE (CONTROL PROBE)
-        currentpos = v.IndexOf("Available Blowers")
-        endpos = v.IndexOf("Control Sensors")
+        currentpos = page.IndexOf("Available Blowers")
+        endpos = page.IndexOf("Control Sensors")
         ' With no "Available Blowers" heading the blower names keep their previous values.
         If currentpos > 0 Then
-            currentpos = FindNamePair(v, save.BlowerPair, currentpos)
+            currentpos = FindNamePair(page, save.BlowerPair, currentpos)
             ' A match past "Control Sensors" is a control probe, not a blower.
             If currentpos < 0 Or currentpos > endpos Then
                 StatusUpdate("No Blower Configured")
                 save.BlowerPair.name = "No Blower"
             Else
-                currentpos = FindNamePair(v, save.BlowerPair2, currentpos)
+                currentpos = FindNamePair(page, save.BlowerPair2, currentpos)
                 If currentpos < 0 Or currentpos > endpos Then
                     save.BlowerPair2.name = "No Blower"
                 End If
@@ -82,17 +81,17 @@ Partial Public Class StokerLog
         End If
 
 
-        currentpos = v.IndexOf("Control Sensors")
+        currentpos = page.IndexOf("Control Sensors")
         If currentpos < 0 Then
             StatusUpdateError("Stoker response invalid (no Control Sensor tag)")
             Return False
         End If
 
         'first Control Probe
-        controlnum = FindNamePair(v, save.ControlProbe.Name, currentpos)
+        controlnum = FindNamePair(page, save.ControlProbe.Name, currentpos)
         ' A name found past "Alarm Sensors" is an alarm probe. Both control probes get the "No
         ' Control" marker that UpdateTempPanel checks before touching the fire panels.
-        If controlnum < 0 Or controlnum > v.IndexOf("Alarm Sensors") Then
+        If controlnum < 0 Or controlnum > page.IndexOf("Alarm Sensors") Then
             save.ControlProbe.Name.name = "No Control"
             StatusUpdate("No (Fire) control Probes found")
             save.ControlProbe2.Name.name = "No Control"
@@ -105,10 +104,10 @@ Partial Public Class StokerLog
             FireText.Text = save.ControlProbe.Name.name
 
             'locate associated values 
-            currentpos = v.IndexOf("<td>", currentpos) + 4
-            startpos = v.IndexOf("<", currentpos)
-            save.ControlProbe.Current.value = v.Substring(currentpos, startpos - currentpos)
-            FindValuePair(v, save.ControlProbe.Target, currentpos)
+            currentpos = page.IndexOf("<td>", currentpos) + 4
+            startpos = page.IndexOf("<", currentpos)
+            save.ControlProbe.Current.value = page.Substring(currentpos, startpos - currentpos)
+            FindValuePair(page, save.ControlProbe.Target, currentpos)
             FireTarget.Text = save.ControlProbe.Target.value
 
             ' maxtemp keeps the graph ceiling 10 above the highest target or reading; a target of
@@ -117,21 +116,21 @@ Partial Public Class StokerLog
             maxtemp = Math.Max(maxtemp, save.ControlProbe.Current.value + 10.0!)
 
             ' LOW AND HIGH FIRE TEMPERATURE RANGE
-            currentpos = v.IndexOf("input", currentpos)
-            FindValuePair(v, save.ControlProbe.LowSet, currentpos)
-            FindValuePair(v, save.ControlProbe.HighSet, currentpos)
+            currentpos = page.IndexOf("input", currentpos)
+            FindValuePair(page, save.ControlProbe.LowSet, currentpos)
+            FindValuePair(page, save.ControlProbe.HighSet, currentpos)
 
             ' The second control probe is searched after the first one's "ser_num" tag, so the
             ' first is not matched again.
-            currentpos = v.IndexOf("ser_num", currentpos)
+            currentpos = page.IndexOf("ser_num", currentpos)
             If currentpos < 0 Then
                 StatusUpdateError("Stoker response invalid (no ser_num tag)")
                 Return False
             End If
 
             'second Control Probe
-            controlnum = FindNamePair(v, save.ControlProbe2.Name, currentpos)
-            If controlnum < 0 Or controlnum > v.IndexOf("Alarm Sensors") Then
+            controlnum = FindNamePair(page, save.ControlProbe2.Name, currentpos)
+            If controlnum < 0 Or controlnum > page.IndexOf("Alarm Sensors") Then
                 save.ControlProbe2.Name.name = "No Control"
                 save.ControlProbe2.Name.SerialNum = "XXXX"
             Else
@@ -145,19 +144,19 @@ Partial Public Class StokerLog
                 StokerLog2.FireText2.Text = save.ControlProbe2.Name.name
 
                 'locate associated values 
-                currentpos = v.IndexOf("<td>", currentpos) + 4
-                startpos = v.IndexOf("<", currentpos)
-                save.ControlProbe2.Current.value = v.Substring(currentpos, startpos - currentpos)
+                currentpos = page.IndexOf("<td>", currentpos) + 4
+                startpos = page.IndexOf("<", currentpos)
+                save.ControlProbe2.Current.value = page.Substring(currentpos, startpos - currentpos)
                 StokerLog2.FireCurrent2.Text = save.ControlProbe2.Current.value
-                FindValuePair(v, save.ControlProbe2.Target, currentpos)
+                FindValuePair(page, save.ControlProbe2.Target, currentpos)
                 StokerLog2.FireTarget2.Text = save.ControlProbe2.Target.value
 
                 StokerLog2.maxtemp2 = Math.Max(StokerLog2.maxtemp2, save.ControlProbe2.Target.value + 10.0!)
                 StokerLog2.maxtemp2 = Math.Max(StokerLog2.maxtemp2, save.ControlProbe2.Current.value + 10.0!)
 
-                currentpos = v.IndexOf("input", currentpos)
-                FindValuePair(v, save.ControlProbe2.LowSet, currentpos)
-                FindValuePair(v, save.ControlProbe2.HighSet, currentpos)
+                currentpos = page.IndexOf("input", currentpos)
+                FindValuePair(page, save.ControlProbe2.LowSet, currentpos)
+                FindValuePair(page, save.ControlProbe2.HighSet, currentpos)
             End If
         End If
 
@@ -166,70 +165,70 @@ Partial Public Class StokerLog
         save.ProbeCount = 0
 
         ' ALARM PROBES
-        currentpos = v.IndexOf("Alarm Sensors")
-        Dim monitorstartpos As Integer = v.IndexOf("Monitoring")
+        currentpos = page.IndexOf("Alarm Sensors")
+        Dim monitorstartpos As Integer = page.IndexOf("Monitoring")
         ' At most 16 probes (indexes 0 to 15) are read across the alarm and monitor sections
         ' together, so save.Probe needs at least 16 slots. A missing "input size" gives -1 and
         ' ends the loop.
         Do Until (currentpos <= 0) Or (save.ProbeCount > 15)
             ' PROBE NAME AND IDENTIFICATION (USE "TID")
-            currentpos = FindNamePair(v, save.Probe(save.ProbeCount).Name, currentpos)
+            currentpos = FindNamePair(page, save.Probe(save.ProbeCount).Name, currentpos)
             'added check that doesn't find stokers alarm probe names under monitoring
             If currentpos < 0 Or currentpos > monitorstartpos Then Exit Do
             save.Probe(save.ProbeCount).type = probetype.alarm
             save.Probe(save.ProbeCount).alarmtype = alarmtype.food
             ' CURRENT TEMPERATURE
-            currentpos = v.IndexOf("<td>", currentpos) + 4
-            startpos = v.IndexOf("<", currentpos)
-            save.Probe(save.ProbeCount).Current.value = v.Substring(currentpos, startpos - currentpos)
+            currentpos = page.IndexOf("<td>", currentpos) + 4
+            startpos = page.IndexOf("<", currentpos)
+            save.Probe(save.ProbeCount).Current.value = page.Substring(currentpos, startpos - currentpos)
             If save.Probe(save.ProbeCount).Current.value > maxtemp Then maxtemp = save.Probe(save.ProbeCount).Target.value + 10.0!
 
             ' TARGET TEMPERATURE
-            FindValuePair(v, save.Probe(save.ProbeCount).Target, currentpos)
+            FindValuePair(page, save.Probe(save.ProbeCount).Target, currentpos)
             maxtemp = Math.Max(maxtemp, save.Probe(save.ProbeCount).Target.value + 10.0!)
             maxtemp = Math.Max(maxtemp, save.Probe(save.ProbeCount).Current.value + 10.0!)
 
             ' LOW AND HIGH ALARM TEMPERATURE RANGE
-            currentpos = v.IndexOf("input", currentpos)
-            FindValuePair(v, save.Probe(save.ProbeCount).LowSet, currentpos)
-            FindValuePair(v, save.Probe(save.ProbeCount).HighSet, currentpos)
+            currentpos = page.IndexOf("input", currentpos)
+            FindValuePair(page, save.Probe(save.ProbeCount).LowSet, currentpos)
+            FindValuePair(page, save.Probe(save.ProbeCount).HighSet, currentpos)
             save.ProbeCount = save.ProbeCount + 1
             ' Skip ahead to the next probe's input row.
-            currentpos = v.IndexOf("input size", currentpos)
+            currentpos = page.IndexOf("input size", currentpos)
         Loop
 
         ' MONITOR SENSORS
-        currentpos = v.IndexOf("Monitoring")
-        Dim scriptstartpos As Integer = v.IndexOf("SCRIPT")
+        currentpos = page.IndexOf("Monitoring")
+        Dim scriptstartpos As Integer = page.IndexOf("SCRIPT")
         Do Until (currentpos <= 0) Or (save.ProbeCount > 15)
             ' PROBE NAME AND IDENTIFICATION (USE "TID")
-            currentpos = FindNamePair(v, save.Probe(save.ProbeCount).Name, currentpos)
+            currentpos = FindNamePair(page, save.Probe(save.ProbeCount).Name, currentpos)
             ' "SCRIPT" bounds the monitor section the same way; without it no monitor probe is
             ' read.
             If currentpos < 0 Or currentpos > scriptstartpos Then Exit Do
             save.Probe(save.ProbeCount).type = probetype.monitor
             save.Probe(save.ProbeCount).alarmtype = alarmtype.none
             ' CURRENT TEMPERATURE
-            currentpos = v.IndexOf("<td>", currentpos) + 4
-            startpos = v.IndexOf("<", currentpos)
-            save.Probe(save.ProbeCount).Current.value = v.Substring(currentpos, startpos - currentpos)
+            currentpos = page.IndexOf("<td>", currentpos) + 4
+            startpos = page.IndexOf("<", currentpos)
+            save.Probe(save.ProbeCount).Current.value = page.Substring(currentpos, startpos - currentpos)
             If save.Probe(save.ProbeCount).Current.value > maxtemp Then maxtemp = save.Probe(save.ProbeCount).Target.value + 10.0!
 
             ' TARGET TEMPERATURE
-            FindValuePair(v, save.Probe(save.ProbeCount).Target, currentpos)
+            FindValuePair(page, save.Probe(save.ProbeCount).Target, currentpos)
             maxtemp = Math.Max(maxtemp, save.Probe(save.ProbeCount).Target.value + 10.0!)
             maxtemp = Math.Max(maxtemp, save.Probe(save.ProbeCount).Current.value + 10.0!)
 
             ' LOW AND HIGH ALARM TEMPERATURE RANGE
-            currentpos = v.IndexOf("input", currentpos)
-            FindValuePair(v, save.Probe(save.ProbeCount).LowSet, currentpos)
-            FindValuePair(v, save.Probe(save.ProbeCount).HighSet, currentpos)
+            currentpos = page.IndexOf("input", currentpos)
+            FindValuePair(page, save.Probe(save.ProbeCount).LowSet, currentpos)
+            FindValuePair(page, save.Probe(save.ProbeCount).HighSet, currentpos)
             save.ProbeCount = save.ProbeCount + 1
-            currentpos = v.IndexOf("input size", currentpos)
+            currentpos = page.IndexOf("input size", currentpos)
         Loop
 
 
-        FindAlarmTypes(v)
+        FindAlarmTypes(page)
 
         ' UPDATE TEMPERATURE PANEL
         UpdateTempPanel(timestamp)

@@ -7,9 +7,9 @@ Partial Public Class StokerLog
     Inherits System.Windows.Forms.Form
 
     Private Sub RestorPreviousCookToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestorPreviousCookToolStripMenuItem.Click
-        Dim filename = (System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments))
+        Dim mydocs = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments)
         Recalling = True
-        Dim sw As StreamReader
+        Dim sr As StreamReader
         Dim sLine As Object
         Dim StartTime As Object
         Dim lines As Integer
@@ -18,8 +18,8 @@ Partial Public Class StokerLog
         Try
             ' Each line is "timestamp=readings"; the first line's timestamp is the cook start.
             ' True detects the encoding from a byte order mark.
-            sw = New StreamReader(filename + "\telnet_input.txt", True)
-            sLine = sw.ReadLine
+            sr = New StreamReader(mydocs + "\telnet_input.txt", True)
+            sLine = sr.ReadLine
             StartTime = Split(sLine, "=")(0)
             StatusUpdate("Recalling cook from:" & StartTime.ToString)
             ReadStoker(DateTime.Parse(StartTime))
@@ -38,9 +38,9 @@ Partial Public Class StokerLog
             ' then every 1000th line after it.
             lines = 1000
 
-            While sw.Peek >= 0  'for every line in the file
+            While sr.Peek >= 0  'for every line in the file
 
-                sLine = sw.ReadLine              'read one line at a time
+                sLine = sr.ReadLine              'read one line at a time
                 ' Blank lines are skipped because Split would give no element at index 1.
                 If sLine = "" Then
                     Continue While
@@ -58,13 +58,13 @@ Partial Public Class StokerLog
             End While
             zg1.Invalidate()
             zg1.Update()
-            sw.Close()
+            sr.Close()
             Recalling = False
             GraphFirstTime = False
             Application.DoEvents()
             StokerStart(False)
         Catch ex As Exception
-            If sw IsNot Nothing Then sw.Close()
+            If sr IsNot Nothing Then sr.Close()
             Recalling = False
             MsgBox("Sorry. There is no recent cook to recall from.")
         End Try

@@ -163,16 +163,16 @@ Partial Public Class StokerLog
         Dim mydoc As String
 
         mydoc = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-        Dim file As DateTime
-        file = System.IO.File.GetLastWriteTime(mydoc + "\telnet_input.txt")
-        Dim total As TimeSpan
+        Dim lastwrite As DateTime
+        lastwrite = System.IO.File.GetLastWriteTime(mydoc + "\telnet_input.txt")
+        Dim age As TimeSpan
 
 
-        total = Now - file
+        age = Now - lastwrite
         ' Days > 1 means at least two full days since the last write. If the log is missing,
         ' GetLastWriteTime returns a 1601 date, which passes this test. The Move then fails, as it
         ' also does when a .bak already exists, and both failures are ignored.
-        If total.Days > 1 Then
+        If age.Days > 1 Then
             Try
                 System.IO.File.Move(mydoc + "\telnet_input.txt", mydoc + "\telnet_input.bak")
 

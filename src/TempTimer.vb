@@ -43,11 +43,11 @@ Public Class TempTimer
             ' The log is skipped during recall, so replayed lines are not written again.
             WriteString(timestamp & "=" & recvstring)
         End If
-        Dim newline(0) As Char : newline(0) = Chr(&H20)      'Split on space
+        Dim separator(0) As Char : separator(0) = Chr(&H20)      'Split on space
         ' Split on single spaces and drop empty entries so repeated spaces don't make empty
         ' fields. The count of 11 caps the array, so anything after the tenth value stays together
         ' in fields(10).
-        fields = recvstring.Split(newline, 11, StringSplitOptions.RemoveEmptyEntries)
+        fields = recvstring.Split(separator, 11, StringSplitOptions.RemoveEmptyEntries)
 
         ' At least ten fields are needed: the serial in fields(0) and the nine numeric values in
         ' fields(1) to fields(9).
@@ -242,9 +242,9 @@ Public Class TempTimer
         If Counter > 2 Then
             Dim tdiff As Double = timestamp.ToOADate - Curve.Item(Counter - 1).X
             Dim mydate As DateTime = DateAdd(DateInterval.Second, 1, Now)
-            ' value is one second expressed in OADate days.
-            Dim value As Double = mydate.ToOADate() - DateTime.Now.ToOADate()
-            If Math.Abs(Curve.Item(Counter - 1).Y - temp) < 1 And tdiff < (30 * value) Then
+            ' One second expressed in OADate days.
+            Dim oneSecond As Double = mydate.ToOADate() - DateTime.Now.ToOADate()
+            If Math.Abs(Curve.Item(Counter - 1).Y - temp) < 1 And tdiff < (30 * oneSecond) Then
                 Exit Sub
             End If
         End If
