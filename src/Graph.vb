@@ -103,7 +103,7 @@ Module Graph
 
             ' Raising maxtemp to hi + 10 lets GraphUpdate lift the Y axis above the band's top
             ' edge.
-            .maxtemp = Math.Max(CDbl(.maxtemp), hi + 10)
+            .maxtemp = Math.Max(.maxtemp, hi + 10)
             .threashHoldDrawn = True
             .threshold = box
             .zg1.Invalidate()

@@ -142,8 +142,6 @@ Public Class GraphSettingsForm
     End Sub
 
     Public Sub GraphButtonColorPressed(ByVal sender As Object, ByVal e As EventArgs)
-        Dim probetobechanged As Object
-        probetobechanged = CType(sender, Button)
         Dim CPicker As New ColorDialog
         CPicker.AllowFullOpen = True
         CPicker.ShowHelp = True

@@ -77,7 +77,6 @@ Public Class Mail
         ' Set the method that is called back when the send operation ends.
         AddHandler client.SendCompleted, AddressOf SendCompletedCallback
 
-        Dim userState As String = "test message1"
         Try
             ' The send result arrives only through SendCompletedCallback, which uses the shared
             ' message field rather than the userState argument.

@@ -302,11 +302,8 @@ Partial Public Class StokerLog
         Dim x2 As Double
         Dim y1 As Double
         Dim y2 As Double
-        Dim x, y As Integer
-        x = e.X
-        y = e.Y
-        mousePt.X = x
-        mousePt.Y = y
+        mousePt.X = e.X
+        mousePt.Y = e.Y
 
         Dim gfx As System.Drawing.Graphics = Me.CreateGraphics
 
@@ -365,11 +362,8 @@ Partial Public Class StokerLog
 
 
         Dim mousePt As PointF
-        Dim x, y As Integer
-        x = e.X
-        y = e.Y
-        mousePt.X = x
-        mousePt.Y = y
+        mousePt.X = e.X
+        mousePt.Y = e.Y
 
         Dim gfx As System.Drawing.Graphics = Me.CreateGraphics
         If (thePane.FindNearestObject(mousePt, gfx, foundObject, objectIndex) = True) Then

@@ -110,13 +110,10 @@ Partial Public Class StokerLog
         Try
 
             Dim img As System.Drawing.Image = zg1.GraphPane.GetImage()
-            Dim oldimg As Object
-
-            oldimg = img
 
             Dim bmp As New System.Drawing.Bitmap(img.Width, img.Height)
 
-            Dim gr As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(DirectCast(bmp, System.Drawing.Image))
+            Dim gr As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
 
             gr.DrawImage(img, New System.Drawing.Rectangle(0, 0, bmp.Width, bmp.Height), _
              0, 0, img.Width, img.Height, System.Drawing.GraphicsUnit.Pixel)
@@ -130,8 +127,6 @@ Partial Public Class StokerLog
 
         Catch ex As Exception
             FileName = Nothing
-            Dim [static] As String
-            [static] = ex.Message
         End Try
 
     End Sub

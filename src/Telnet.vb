@@ -184,7 +184,6 @@ Public Class Telnet
         remoteIPAddress = IPAddress.Parse(PIPAddress.Trim)                         'IP address from control name URL
         ep = New IPEndPoint(remoteIPAddress, PPort.Trim)
         tnSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
-        Dim bytesSend() As Byte = Encoding.ASCII.GetBytes(Command() & vbCrLf)        ' Stoker wants a line feed - On 9000 it is ignored
         Dim BytesReceived(255) As Byte
 
         Try
@@ -296,8 +295,6 @@ Public Class Telnet
             End If
             Application.DoEvents()       'Do other work
         Loop
-        EndTime = Nothing          'Clear the time variables
-        PostTime = Nothing
 
     End Sub
 End Class

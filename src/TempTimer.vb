@@ -259,20 +259,13 @@ Public Class TempTimer
         Dim Padded As Integer
         Dim Index As Integer
         Dim padding As Single               'a little breathing room
-        Dim dateinc As Double  'time between samples
-        Dim TimeNow As Date
-        Dim DateOffset As Date
-        Dim DateOld As Date
 
         If Counter <= 2 Then Exit Sub
         LastSampleDate = Curve.Item(Counter - 1).X
-        TimeNow = Now
-        dateinc = DateAdd(DateInterval.Second, 1, TimeNow).ToOADate - TimeNow.ToOADate
         Padded = 0
         ' Counts the points just before the last one that sit within 0.0000001 * (Interval/1000)
         ' days of it. The scan stops at the first point further away.
         For Index = (Counter - 2) To 0 Step -1
-            DateOld = Date.FromOADate(Curve.Item(Index).X)
             If Curve.Item(Index).X > LastSampleDate - (0.0000001 * (StokerLog.Timer1.Interval / 1000)) Then
                 Padded += 1
             Else
@@ -289,8 +282,6 @@ Public Class TempTimer
         ' range. With two crowded points, the earlier one moves back 1.67 seconds, the later one
         ' stays put, and the last point is never moved.
         For Index = Counter - Padded - 1 To Counter - 2
-            DateOld = Date.FromOADate(Curve.Item(Index).X)
-            DateOffset = DateAdd(DateInterval.Second, -Padded * padding, Date.FromOADate(Curve.Item(Index).X))
             Padded -= 1
             Curve.Item(Index).X = DateAdd(DateInterval.Second, -Padded * padding, Date.FromOADate(Curve.Item(Index).X)).ToOADate
         Next
