@@ -63,7 +63,7 @@ Module Graph
     ''' <summary>
     ''' Draws one shaded band around the probe targets and replaces any band already on zg1.
     ''' </summary>
-    Public Sub UpdateThreshHold()
+    Public Sub UpdateThreshold()
         'set up threshhold
         Dim box As BoxObj
         With StokerLog
@@ -71,7 +71,7 @@ Module Graph
             Dim lo As Double, hi As Double
             Select Case .save.ProbeCount
                 Case 0
-                    If .threashHoldDrawn = True Then
+                    If .thresholdDrawn = True Then
                         .zg1.GraphPane.GraphObjList.Remove(.threshold)
                     End If
                     Exit Sub
@@ -87,7 +87,7 @@ Module Graph
                     hi = Math.Max(.save.Probe(0).Target.value, .save.Probe(1).Target.value)
             End Select
 
-            If .threashHoldDrawn Then
+            If .thresholdDrawn Then
                 .zg1.GraphPane.GraphObjList.Remove(.threshold)
             End If
 
@@ -104,7 +104,7 @@ Module Graph
             ' Raising maxtemp to hi + 10 lets GraphUpdate lift the Y axis above the band's top
             ' edge.
             .maxtemp = Math.Max(.maxtemp, hi + 10)
-            .threashHoldDrawn = True
+            .thresholdDrawn = True
             .threshold = box
             .zg1.Invalidate()
             .zg1.Update()

@@ -162,7 +162,7 @@ Public Class ProbeDisplay
         Dim thisTextBox = DirectCast(sender, TextBox)
         Dim row As Integer = FindProbeDisplay(thisTextBox.Location.Y)
 #Region "Handle Target"
-        thisTextBox.text = StokerLog.ConvertStringValue(StokerLog.save.Probe(row).Target.value, thisTextBox.text)
+        thisTextBox.Text = StokerLog.ConvertStringValue(StokerLog.save.Probe(row).Target.value, thisTextBox.Text)
 #End Region
 #Region "Update Alarm"
         ' Raising the target above the current reading clears this row's alarm flag before
@@ -175,7 +175,7 @@ Public Class ProbeDisplay
 #End Region
         ' Any target change enables UpdateStokerButton.
         StokerLog.UpdateStokerButton.Enabled = True
-        Graph.UpdateThreshHold()
+        Graph.UpdateThreshold()
     End Sub
 
 
@@ -183,7 +183,7 @@ Public Class ProbeDisplay
         Dim thisTextBox = DirectCast(sender, TextBox)
         Dim row As Integer = FindProbeDisplay(thisTextBox.Location.Y)
         ' Runs on every keystroke, so the saved name always follows the box.
-        StokerLog.save.Probe(row).Name.name = thisTextBox.text
+        StokerLog.save.Probe(row).Name.name = thisTextBox.Text
         StokerLog.UpdateStokerButton.Enabled = True
     End Sub
 
@@ -199,7 +199,7 @@ Public Class ProbeDisplay
             .probedisplaypointer(row).ProbeType.Text = "Monitor"
         End With
         ' Needed because AutoCheck is off.
-        thisRadioButton.checked = True
+        thisRadioButton.Checked = True
     End Sub
     Public Sub AlarmTypeFoodChanged(sender As System.Object, ByVal e As System.EventArgs)
         Dim thisRadioButton = DirectCast(sender, RadioButton)
@@ -209,7 +209,7 @@ Public Class ProbeDisplay
             .probedisplaypointer(row).AlarmTypeNone.Checked = False
             .probedisplaypointer(row).ProbeType.Text = "Alarm"
         End With
-        thisRadioButton.checked = True
+        thisRadioButton.Checked = True
     End Sub
 
     ''' <summary>
@@ -229,13 +229,13 @@ Public Class ProbeDisplay
             Next
             .RampAlgorithm(.save.Probe(thisRow), .reg(thisRow + 1))
         End With
-        thisRadioButton.checked = True
+        thisRadioButton.Checked = True
     End Sub
 
     Public Sub DoGraphChanged(sender As System.Object, ByVal e As System.EventArgs)
         Dim myCheckBox = DirectCast(sender, CheckBox)
         Dim Row As Integer = FindProbeDisplay(myCheckBox.Location.Y)
-        If myCheckBox.checked Then
+        If myCheckBox.Checked Then
             StokerLog.probedisplaypointer(Row).curve.IsVisible = True
         Else
             StokerLog.probedisplaypointer(Row).curve.IsVisible = False

@@ -23,7 +23,7 @@ Partial Public Class StokerLog
     Public Sub PauseStoker()
         StartButton.ForeColor = Color.Black
         StartButton.Text = "Start"
-        timer1.Enabled = False
+        Timer1.Enabled = False
 
     End Sub
 
@@ -69,7 +69,7 @@ Partial Public Class StokerLog
         End If
         UpdateTempPanel(Now())
         GraphFirstTime = True
-        Graph.UpdateThreshHold()
+        Graph.UpdateThreshold()
 
         WriteToStoker()
     End Sub

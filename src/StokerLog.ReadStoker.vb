@@ -233,7 +233,7 @@ Partial Public Class StokerLog
         ' UPDATE TEMPERATURE PANEL
         UpdateTempPanel(timestamp)
 
-        Graph.UpdateThreshHold()
+        Graph.UpdateThreshold()
 
         UpdateStokerButton.Enabled = False
 

@@ -275,7 +275,7 @@ Partial Public Class StokerLog
             End If
 
             StatusText.ForeColor = Color.Black
-            If (telnet.ProcessReceviedString() = False) Then
+            If (telnet.ProcessReceivedString() = False) Then
                 TurnOffLogging()
                 Me.Cursor = oldcursor
                 Exit Sub
@@ -326,9 +326,9 @@ Partial Public Class StokerLog
         Me.save.StokerURL = URL.Text
 
         ' The flag stops the threshold line from being removed twice.
-        If threashHoldDrawn Then
+        If thresholdDrawn Then
             zg1.GraphPane.GraphObjList.Remove(threshold)
-            threashHoldDrawn = False
+            thresholdDrawn = False
         End If
 
     End Sub

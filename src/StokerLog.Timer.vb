@@ -86,8 +86,8 @@ Partial Public Class StokerLog
         If AlarmSettings.TimedAlarm.Checked = True Then _
         alarms.CheckTimedAlarms()
         If Mail.MailLogActive = True Then Mail.SendMailLog()
-        If httponly = True Then
-            If Readstoker(Now) = False Then
+        If HTTPOnly = True Then
+            If ReadStoker(Now) = False Then
                 TurnOffLogging()
                 Exit Sub
             End If
@@ -98,9 +98,9 @@ Partial Public Class StokerLog
                 ' Keeps maxtemp 20 degrees above the highest reading seen.
                 maxtemp = Math.Max(maxtemp, save.ControlProbe.Current.value + 20)
             End If
-            For i = 0 To save.probecount - 1
-                TempTimer.AddSampleToGraph(zg1, probedisplaypointer(i).Curve, Now, save.probe(i).Current.value)
-                maxtemp = Math.Max(maxtemp, save.probe(i).Current.value + 20)
+            For i = 0 To save.ProbeCount - 1
+                TempTimer.AddSampleToGraph(zg1, probedisplaypointer(i).curve, Now, save.Probe(i).Current.value)
+                maxtemp = Math.Max(maxtemp, save.Probe(i).Current.value + 20)
             Next i
             TimerUpdate()
             Timer1.Enabled = True
@@ -126,13 +126,13 @@ Partial Public Class StokerLog
                         Cursor = c
                         StatusUpdate("Waiting to reconnect to stoker...")
                         TimerUpdate()
-                        telnet.wait(10000)
+                        telnet.Wait(10000)
                     End If
                 Loop
                 StatusUpdate("")
                 Timer1.Enabled = False
                 Exit Sub
-            ElseIf telnet.ProcessReceviedString = False Then
+            ElseIf telnet.ProcessReceivedString = False Then
                 TurnOffLogging()
                 Exit Sub
             End If
@@ -140,14 +140,14 @@ Partial Public Class StokerLog
         alarms.ConnectionAlarmFired = False 'Live data, so no more connect time out
         ' The first tick after HTTP only clears the flag and restarts the timer. TimerUpdate is
         ' skipped that time.
-        If firstafterhttp Then firstafterhttp = False : Timer1.Enabled = True : Exit Sub 'HTTP only starts timer on the index.html page
+        If FirstAfterHTTP Then FirstAfterHTTP = False : Timer1.Enabled = True : Exit Sub 'HTTP only starts timer on the index.html page
         'Do all the stuff we used to do in the read stoker rouine.
         TimerUpdate()
         Timer1.Enabled = True
     End Sub
 
     Private Sub TimerUpdate()
-        FileLog.Log()
+        Filelog.Log()
         alarms.check_alarms()
         lid.CheckLidOpen()
         Dim i As Integer
@@ -194,7 +194,7 @@ Partial Public Class StokerLog
                 save.ControlProbe.Target.value = save.TimedCookTemp(i)
                 CaptionEditForm.WhichGraph = zg1
 
-                CaptionEditForm.WriteCaption("Time Cook " & i, Color.Maroon, save.controlprobe.current.value, Now)
+                CaptionEditForm.WriteCaption("Time Cook " & i, Color.Maroon, save.ControlProbe.Current.value, Now)
                 ' A new target goes to the stoker only when it is connected for real.
                 If simulating = False Then WriteToStoker()
             End If
@@ -297,10 +297,10 @@ Partial Public Class StokerLog
         zg1.GraphPane.XAxis.Scale.Min = Now.ToOADate
         ' The starting view is a 10-minute window.
         zg1.GraphPane.XAxis.Scale.Max = DateAdd(DateInterval.Second, GraphHorizontalTime, Now).ToOADate
-        If save.probecount > 0 Then
+        If save.ProbeCount > 0 Then
             Dim i As Integer
-            For i = 0 To save.probecount - 1
-                probedisplaypointer(i).Curve.Label.Text = probedisplaypointer(i).ProbeName.Text.Trim(" "c)
+            For i = 0 To save.ProbeCount - 1
+                probedisplaypointer(i).curve.Label.Text = probedisplaypointer(i).ProbeName.Text.Trim(" "c)
             Next
         End If
         ' AxisChange recalculates the axes after the scale change. Invalidate and Update then

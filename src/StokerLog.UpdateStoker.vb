@@ -45,7 +45,7 @@ Partial Public Class StokerLog
         ' ForwardStep holds each fan reading flat until the next sample arrives.
         myCurve2.Line.StepType = StepType.ForwardStep
 
-        myPane.xAxis.MajorGrid.IsVisible = True
+        myPane.XAxis.MajorGrid.IsVisible = True
 
         myPane.YAxis.Scale.FontSpec.FontColor = Color.Red
         myPane.YAxis.Title.FontSpec.FontColor = Color.Red
@@ -115,7 +115,7 @@ Partial Public Class StokerLog
         Dim myCurve2 As LineItem = myPane.AddCurve("Fan", listfan2, Color.Blue, SymbolType.Default)
 
 
-        myPane.xAxis.MajorGrid.IsVisible = True
+        myPane.XAxis.MajorGrid.IsVisible = True
         myPane.YAxis.Scale.FontSpec.FontColor = Color.Red
         myPane.YAxis.Title.FontSpec.FontColor = Color.Red
 
@@ -221,9 +221,9 @@ Partial Public Class StokerLog
         Dim diff As Integer = 20
         ' This has the same keep-warm exit as ChangeRamp, so starting the ramp with food already
         ' done goes straight to keep-warm.
-        If probe.current.value >= probe.target.value Then
-            save.ControlProbe.target.value = probe.target.value
-            FireTarget.Text = save.ControlProbe.target.value
+        If probe.Current.value >= probe.Target.value Then
+            save.ControlProbe.Target.value = probe.Target.value
+            FireTarget.Text = save.ControlProbe.Target.value
             save.ControlProbe.alarmtype = alarmtype.none
             FireLow.Hide()
             FireHigh.Hide()
@@ -231,9 +231,9 @@ Partial Public Class StokerLog
             RampData.UpdateRamp = False
             StatusUpdate("Entering Keep Warm mode...")
             WriteToStoker()
-        ElseIf probe.target.value > save.ControlProbe.target.value Then
-            save.ControlProbe.target.value = probe.target.value + diff
-            FireTarget.Text = save.ControlProbe.target.value
+        ElseIf probe.Target.value > save.ControlProbe.Target.value Then
+            save.ControlProbe.Target.value = probe.Target.value + diff
+            FireTarget.Text = save.ControlProbe.Target.value
             FireTarget.Update()
             RampData.UpdateRamp = True
             StatusUpdate("Increasing fire temp to " & FireTarget.Text)
@@ -285,12 +285,12 @@ Partial Public Class StokerLog
         Dim i As Integer
         ' When the food reaches its target, the fire target is set equal to it, fire alarms are
         ' cleared and ramping stops for good, because UpdateRamp is False.
-        If RampData.Probe.current.value >= RampData.Probe.target.value Then
+        If RampData.Probe.Current.value >= RampData.Probe.Target.value Then
             RampData.UpdateRamp = False
-            save.ControlProbe.target.value = RampData.Probe.target.value
-            FireTarget.Text = CStr(RampData.Probe.target.value)
-            StatusUpdate("Changing Ramp temp to " & CStr(save.ControlProbe.target.value))
-            Stoker_Simulate.SimulationFireTemp.Value = save.ControlProbe.target.value
+            save.ControlProbe.Target.value = RampData.Probe.Target.value
+            FireTarget.Text = CStr(RampData.Probe.Target.value)
+            StatusUpdate("Changing Ramp temp to " & CStr(save.ControlProbe.Target.value))
+            Stoker_Simulate.SimulationFireTemp.Value = save.ControlProbe.Target.value
             save.ControlProbe.alarmtype = alarmtype.none
             FireLow.Hide()
             FireHigh.Hide()
@@ -303,17 +303,17 @@ Partial Public Class StokerLog
         ' the food target, capped at the current fire target so this step can only lower it.
         ' Example: food target 200 and KeepWarmPercent 80 gives a trigger at 160; i = 240, so a
         ' fire target of 250 drops to 240, while 225 stays.
-        If RampData.Probe.current.value >= RampData.Probe.target.value * KeepWarmPercent / 100 Then
-            i = CInt(RampData.Probe.target.value * 1.2)
-            If i > save.ControlProbe.target.value Then
-                i = CInt(save.ControlProbe.target.value)
+        If RampData.Probe.Current.value >= RampData.Probe.Target.value * KeepWarmPercent / 100 Then
+            i = CInt(RampData.Probe.Target.value * 1.2)
+            If i > save.ControlProbe.Target.value Then
+                i = CInt(save.ControlProbe.Target.value)
             End If
             ' The Stoker is written only when the value changes, so repeated ticks at the same
             ' level send no posts.
-            If save.ControlProbe.target.value <> i Then
-                save.ControlProbe.target.value = i
+            If save.ControlProbe.Target.value <> i Then
+                save.ControlProbe.Target.value = i
                 Stoker_Simulate.SimulationFireTemp.Value = i
-                FireTarget.Text = save.ControlProbe.target.value
+                FireTarget.Text = save.ControlProbe.Target.value
                 FireTarget.Update()
                 StatusUpdate("Changing Ramp temp to " & CStr(i))
                 WriteToStoker()
@@ -418,7 +418,7 @@ Partial Public Class StokerLog
         ' Empty messages clear the status line without writing to the log. StatusUpdateError
         ' always logs.
         If message <> "" Then
-            Filelog.logmessage(message)
+            Filelog.LogMessage(message)
         End If
         ' Update repaints at once, because the network posts that follow block the UI thread.
         StatusText.Update()

@@ -111,7 +111,7 @@ Partial Public Class StokerLog
 #Region "Temp Graph Globals"
 
     Public threshold As BoxObj
-    Public threashHoldDrawn As Boolean = False
+    Public thresholdDrawn As Boolean = False
     Public lastThreshold As Integer
 
     ''' <summary>

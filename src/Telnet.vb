@@ -114,7 +114,7 @@ Public Class Telnet
             End While
         End If
 
-        ' Cleared so ProcessReceviedString returns early until stream data arrives.
+        ' Cleared so ProcessReceivedString returns early until stream data arrives.
         RecvString = Nothing
         StokerLog.StatusUpdate("Stoker started at: " & Now)
         Wait(1000)
@@ -135,7 +135,7 @@ Public Class Telnet
     ''' Returns False only when the controller is judged hung. Replies under 10 characters are left
     ''' to accumulate.
     ''' </summary>
-    Function ProcessReceviedString()
+    Function ProcessReceivedString()
         Dim Str As String
         Str = StokerLog.telnet.RecvString
         Dim linestart As Integer = 0

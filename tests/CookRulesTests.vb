@@ -147,11 +147,11 @@ Public Class CookRulesTests
                    main.save.Probe(0).Target.value = 190
                    main.save.Probe(1).Target.value = 205
                    main.maxtemp = 100
-                   Graph.UpdateThreshHold()
+                   Graph.UpdateThreshold()
                    Assert.Equal(215, main.maxtemp)
                    Assert.Equal((210.0, 25.0), (band().Location.Y, band().Location.Height))
                    main.save.ProbeCount = 1
-                   Graph.UpdateThreshHold()
+                   Graph.UpdateThreshold()
                    Assert.Equal((200.0, 20.0), (band().Location.Y, band().Location.Height))
                End Sub)
     End Sub

@@ -58,7 +58,7 @@ Public Class ParsingTests
 
                    ' Whole lines are taken from what the stream brought; a partial last line waits.
                    main.telnet.RecvString = "7C0000116F0FB530: 3 25 77 -7.5 0.2 1 0.8 23.3 151.5 " & vbCrLf & "3A0000116F13F730: 3 25 77 -7.5 0.2 1 0.8 23.3 99.5 " & vbCrLf & "7C0000116F0FB5"
-                   Assert.True(main.telnet.ProcessReceviedString())
+                   Assert.True(main.telnet.ProcessReceivedString())
                    Assert.Equal(151.5F, main.save.Probe(0).Current.value)
                    Assert.Equal("7C0000116F0FB5", main.telnet.RecvString)
                End Sub)
