@@ -9,7 +9,7 @@ Public Class TwitterForm
     Private Sub TwitterClose_Click(sender As System.Object, e As System.EventArgs) Handles TwitterClose.Click
         ' Text of the NumericUpDown is converted to the setting's type on assignment.
         My.Forms.StokerLog.Settings.TwitterInterval = TwitterInterval.Text
-        My.Forms.StokerLog.Settings.SaveTwitterSettings()
+        Settings.SaveTwitterSettings()
 
         ' Minutes to milliseconds: the default 30 gives 30 * 60 * 1000 = 1,800,000.
         My.Forms.StokerLog.TwitterTimer.Interval = My.Forms.StokerLog.Settings.TwitterInterval * 60 * 1000
