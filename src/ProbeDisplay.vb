@@ -161,10 +161,7 @@ Public Class ProbeDisplay
     Public Sub TargetChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim thisTextBox = DirectCast(sender, TextBox)
         Dim row As Integer = FindProbeDisplay(thisTextBox.Location.Y)
-#Region "Handle Target"
         thisTextBox.Text = StokerLog.ConvertStringValue(StokerLog.save.Probe(row).Target.value, thisTextBox.Text)
-#End Region
-#Region "Update Alarm"
         ' Raising the target above the current reading clears this row's alarm flag before
         ' CheckAlarmsOff runs.
         If StokerLog.save.Probe(row).Target.value > StokerLog.save.Probe(row).Current.value Then
@@ -172,7 +169,6 @@ Public Class ProbeDisplay
             StokerLog.alarms.CheckAlarmsOff()
         End If
 
-#End Region
         ' Any target change enables UpdateStokerButton.
         StokerLog.UpdateStokerButton.Enabled = True
         Graph.UpdateThreshold()

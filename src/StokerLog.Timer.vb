@@ -1,8 +1,6 @@
-#Region "Imports statements"
 Imports System.Threading
 Imports System.Drawing.Drawing2D
 Imports ZedGraph
-#End Region
 
 Partial Public Class StokerLog
     Inherits Form
